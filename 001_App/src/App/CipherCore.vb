@@ -1,0 +1,86 @@
+Namespace App
+Friend NotInheritable Class CipherCore
+
+    Private _key As ByteStream
+    Private _forEncryption As Boolean
+    Private _bitLength As Integer
+
+    Friend Sub Initialize(ByVal forEncryption As Boolean, ByVal transform As ICipherTransform)
+        ' The transform must be a ByteStream. Any other type fails here with InvalidCastException.
+        _key = DirectCast(transform, ByteStream)
+        _forEncryption = forEncryption
+        _bitLength = _key.Modulus.BitLength
+    End Sub
+
+    Friend Function GetOutputBlockSize() As Integer
+        If _forEncryption Then
+            Return (_bitLength - EmbeddedData.ReadInt32(17968)) \ EmbeddedData.ReadInt32(17972)
+        End If
+        Return (_bitLength + EmbeddedData.ReadInt32(17976)) \ EmbeddedData.ReadInt32(17980)
+    End Function
+
+    Friend Function GetInputBlockSize() As Integer
+        If _forEncryption Then
+            Return (_bitLength + EmbeddedData.ReadInt32(17984)) \ EmbeddedData.ReadInt32(17988)
+        End If
+        Return (_bitLength - EmbeddedData.ReadInt32(17992)) \ EmbeddedData.ReadInt32(17996)
+    End Function
+
+    ''' <summary>
+    ''' The caller's array is used directly when the range covers all of it. Otherwise the range is
+    ''' copied out first.
+    ''' </summary>
+    Friend Function PrepareBlock(ByVal input As Byte(), ByVal offset As Integer, ByVal length As Integer) As CipherBlock
+        Dim block As Byte()
+        If offset <> 0 OrElse length <> input.Length Then
+            block = New Byte(length - 1) {}
+            InstanceHolder059.Create(input, offset, block, EmbeddedData.ReadInt32(18012), length)
+        Else
+            block = input
+        End If
+        Dim result As New CipherBlock(EmbeddedData.ReadInt32(18016), block)
+        Return result
+    End Function
+
+    Friend Function ExtractBytes(ByVal block As CipherBlock) As Byte()
+        Dim bytes As Byte() = block.GetBytes()
+        ' Only encryption output is widened. A chunk shorter than GetInputBlockSize becomes an
+        ' array of exactly that size, so encrypted chunks share one length, while decrypted chunks
+        ' keep their own length.
+        If _forEncryption Then
+            Dim size As Integer = GetInputBlockSize()
+            If bytes.Length < size Then
+                Dim padded As Byte() = New Byte(size - 1) {}
+                ArrayCopier.Invoke(bytes, padded, padded.Length - bytes.Length)
+                bytes = padded
+            End If
+        End If
+        Return bytes
+    End Function
+
+    Friend Function MixBlocks(ByVal input As CipherBlock) As CipherBlock
+        ' With the split key, the power is taken modulo third and fourth separately, then joined
+        ' by the Chinese remainder rule ((first - second) * seventh mod third) * fourth + second.
+        ' For example, third 5, fourth 3, first 2, second 1, seventh 2 give 2 * 3 + 1 = 7.
+        If TypeOf _key Is BlobSet Then
+            Dim blobs As BlobSet = DirectCast(_key, BlobSet)
+            Dim third As CipherBlock = blobs.Third
+            Dim fourth As CipherBlock = blobs.Fourth
+            Dim fifth As CipherBlock = blobs.Fifth
+            Dim sixth As CipherBlock = blobs.Sixth
+            Dim seventh As CipherBlock = blobs.Seventh
+            Dim first As CipherBlock = input.Remainder(third).ModPow(fifth, third)
+            Dim second As CipherBlock = input.Remainder(fourth).ModPow(sixth, fourth)
+            Dim mixed As CipherBlock = first.Subtract(second)
+            mixed = mixed.Multiply(seventh)
+            mixed = mixed.Modulo(third)
+            Dim result As CipherBlock = mixed.Multiply(fourth)
+            result = result.Add(second)
+            Return result
+        End If
+        ' With a single key, the result is one modular power using the key's exponent and modulus.
+        Return input.ModPow(_key.Exponent, _key.Modulus)
+    End Function
+
+End Class
+End Namespace
