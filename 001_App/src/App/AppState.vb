@@ -9,6 +9,10 @@ Friend NotInheritable Class AppState
     Friend Shared HotKey As GlobalHotKey
     Friend Shared CryptoLicense As LicenseClient
     Friend Shared Banner As FileScanner.Banner = New FileScanner.Banner()
+    ''' <summary>
+    ''' Lock taken while a shared list is replaced, so no reader sees it half filled.
+    ''' </summary>
+    Friend Shared ReadOnly SyncRoot As New Object()
 
     ''' <summary>
     ''' Call at most once: the four fields are Nothing afterwards, so a second call fails at the

@@ -5,4 +5,8 @@ Namespace App
     ''' </summary>
     Friend Delegate Sub ChangeHandler(ByVal sender As Object, ByVal e As ChangeEventArgs)
 
+    Friend Class ChangeEventArgs
+        Inherits EventArgs
+    End Class
+
 End Namespace

@@ -160,7 +160,7 @@ Friend NotInheritable Class DirectoryScanner
                                                ' without it is treated as a file.
                                                If ((HND.dwFileAttributes And 16) = 0) Then
                                                    fileEntry = New FoundFile
-                                                   fileEntry.Folder = localDirectory
+                                                   fileEntry.PathName = localDirectory
                                                    fileEntry.Extension = HND.cFileName.Substring(HND.cFileName.LastIndexOf("."c) + 1).ToLower().Trim()
                                                    ' BinarySearch needs FileExtensions sorted. Entries
                                                    ' must be lowercase with no dot. A name with no dot
@@ -180,10 +180,10 @@ Friend NotInheritable Class DirectoryScanner
                                                        End If
                                                        If Not stop1 Then
                                                            fileEntry.FileName = HND.cFileName
-                                                           fileEntry.ModifiedDate = New Date((CLng(HND.ftLastWriteTime.dwHighDateTime) << 32) Or (HND.ftLastWriteTime.dwLowDateTime))
+                                                           fileEntry.LastWriteTime = Date.FromFileTime((CLng(HND.ftLastWriteTime.dwHighDateTime) << 32) Or (HND.ftLastWriteTime.dwLowDateTime))
                                                            fileEntry.ReadOnly = ((HND.dwFileAttributes And &H1) = &H1)
                                                            fileEntry.Hidden = ((HND.dwFileAttributes And &H2) = &H2)
-                                                           fileEntry.Bytes = HND.nFileSizeLow
+                                                           fileEntry.FileSizeInBytes = HND.nFileSizeLow
                                                            SyncLock LockObject
                                                                Me.FilesFound.Add(fileEntry)
                                                                Me.FileCount += 1

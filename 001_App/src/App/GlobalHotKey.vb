@@ -128,7 +128,7 @@ Friend NotInheritable Class GlobalHotKey
 #Region "Funcs"
     Friend Sub LoadSettings()
         ' Expects the shape SaveSettings writes: modifier names, then the key as a number.
-        Dim lFromSettings As String = CStr(FileScanner.UserSettings.Default.Settings_HotKeys_QuickCopy).Trim()
+        Dim lFromSettings As String = CStr(FileScanner.UserSettings.Default.GlobalHotKey).Trim()
 
         If Not String.IsNullOrEmpty(lFromSettings) Then
             Me.Ctrl2 = lFromSettings.Contains(StringTable.ReadString(4918))
@@ -162,7 +162,7 @@ Friend NotInheritable Class GlobalHotKey
     Friend Sub SaveSettings()
         Dim lKeyCode As Integer = CInt(Me.Key)
         ' Uses the same format as DisplayText, but with the numeric key code in place of its name.
-        FileScanner.UserSettings.Default.Settings_HotKeys_QuickCopy = String.Format(StringTable.ReadString(4905), Me.ModifierNames, lKeyCode.ToString())
+        FileScanner.UserSettings.Default.GlobalHotKey = String.Format(StringTable.ReadString(4905), Me.ModifierNames, lKeyCode.ToString())
         FileScanner.UserSettings.Default.Save()
     End Sub
 
@@ -172,7 +172,7 @@ Friend NotInheritable Class GlobalHotKey
             ' These two key values are refused without calling the system; LastErrorMessage
             ' explains why.
             Case EmbeddedData.ReadInt32(1620), EmbeddedData.ReadInt32(1624)
-                _LastErrorMessage = InvalidKeyMessage.GetText()
+                _LastErrorMessage = StringResources.CanNotRegisterHotkeyNoValidKeySupplied
                 Return EmbeddedData.ReadInt32(1636) <> 0
         End Select
 
@@ -181,7 +181,7 @@ Friend NotInheritable Class GlobalHotKey
         Else
             ' RegisterHotKey fails, for example, when the combination is already registered by
             ' this or another program.
-            _LastErrorMessage = Service95.GetText()
+            _LastErrorMessage = StringResources.Can_not_register_hotkey__Please_try_a_different_key_combination
             Return EmbeddedData.ReadInt32(1632) <> 0
         End If
     End Function

@@ -242,5 +242,12 @@ Module LicenseManager
     Return objLicense
   End Function
 
+  ''' <summary>
+  ''' Reminds the user that the licence token did not validate; the check itself is not changed.
+  ''' </summary>
+  Private Sub SetNagScreen()
+    MessageBoxHelper.ShowInfo(My.Resources.LicenseInvalidText)
+  End Sub
+
 End Module
 End Namespace

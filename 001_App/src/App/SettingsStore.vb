@@ -131,6 +131,8 @@ Friend NotInheritable Class SettingsStore
                 Else
                     Dim tmpStr As String = text.Substring(start, findChar - start)
                     tmpStr = PathUtil.TrimLast(tmpStr)
+                    ' Skipped separators are turned back into the U+03C5 they stand for.
+                    tmpStr = tmpStr.Replace(ArchiveWriter.EscapedSeparator, ChrW(&H3C5))
                     ' U+03B5 stands for an empty string, and U+03B6 stands for a literal U+03B5.
                     If tmpStr = ChrW(&H3B5) Then
                         tmpStr = String.Empty

@@ -338,5 +338,68 @@ Namespace App
                 Return ResourceManager.GetString("YourAnnualLicenseForTheZALREVIKFileScannerHasExpired", resourceCulture)
             End Get
         End Property
+
+        '<summary>
+        '  Looks up a localized string.
+        '</summary>
+        Friend Shared ReadOnly Property LicenseOwnerText() As String
+            Get
+                Return ResourceManager.GetString("LicenseOwnerText", resourceCulture)
+            End Get
+        End Property
+
+        '<summary>
+        '  Looks up a localized string.
+        '</summary>
+        Friend Shared ReadOnly Property MaximumUsersText() As String
+            Get
+                Return ResourceManager.GetString("MaximumUsersText", resourceCulture)
+            End Get
+        End Property
+
+        '<summary>
+        '  Looks up a localized string.
+        '</summary>
+        Friend Shared ReadOnly Property NetworkLicenseText() As String
+            Get
+                Return ResourceManager.GetString("NetworkLicenseText", resourceCulture)
+            End Get
+        End Property
+
+        '<summary>
+        '  Looks up a localized string.
+        '</summary>
+        Friend Shared ReadOnly Property CategoryExistsMessage() As String
+            Get
+                Return ResourceManager.GetString("CategoryExistsMessage", resourceCulture)
+            End Get
+        End Property
+
+        '<summary>
+        '  Looks up a localized string.
+        '</summary>
+        Friend Shared ReadOnly Property ExpiresText() As String
+            Get
+                Return ResourceManager.GetString("ExpiresText", resourceCulture)
+            End Get
+        End Property
+
+        '<summary>
+        '  Looks up a localized string.
+        '</summary>
+        Friend Shared ReadOnly Property LicenseTypeText() As String
+            Get
+                Return ResourceManager.GetString("LicenseTypeText", resourceCulture)
+            End Get
+        End Property
+
+        '<summary>
+        '  Looks up a localized string.
+        '</summary>
+        Friend Shared ReadOnly Property VersionCaption() As String
+            Get
+                Return ResourceManager.GetString("VersionCaption", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace

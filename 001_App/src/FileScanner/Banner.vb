@@ -18,6 +18,7 @@ Public Class Banner
         BackgroundColor = String.Empty
         Url = String.Empty
         Company = String.Empty
+        ImageText = String.Empty
         _IsLoaded = False
     End Sub
 #End Region
@@ -34,6 +35,11 @@ Public Class Banner
     Public Property Url As String
 
     Public Property Company As String
+
+    ''' <summary>
+    ''' Caption shown on the banner while it has no picture.
+    ''' </summary>
+    Public Property ImageText As String
 
     <NonSerialized()> _
     Private _IsLoaded As Boolean
@@ -110,6 +116,7 @@ Public Class Banner
 
         Me.Url = Banner.Url
         Me.Company = Banner.Company
+        Me.ImageText = Banner.ImageText
 
         _IsLoaded = True
         Return True

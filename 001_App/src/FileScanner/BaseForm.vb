@@ -64,7 +64,10 @@ Public Class BaseForm
             Dim winSize As Rectangle? = CType(FormSizeSettings.Default(Me.Name), Rectangle?)
             ' A missing or empty entry keeps the designer size and position.
             If winSize IsNot Nothing AndAlso Not (winSize.Value.IsEmpty) Then
-                NormalizeRectangleSize(winSize.Value)
+                ' Value is a copy, so the normalized bounds are taken back from a variable.
+                Dim rect As Rectangle = winSize.Value
+                NormalizeRectangleSize(rect)
+                winSize = rect
                 Me.Left = winSize.Value.Left
                 Me.Top = winSize.Value.Top
                 Me.Width = winSize.Value.Width

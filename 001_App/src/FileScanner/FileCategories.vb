@@ -33,7 +33,7 @@ Public Class FileCategories
         End Get
     End Property
 
-    Protected Friend ReadOnly Property AllExtensions(Optional forceReload As Boolean = False) As List(Of FileExtension)
+    Protected Friend ReadOnly Property GetExtensions(Optional forceReload As Boolean = False) As List(Of FileExtension)
         Get
             ' The list is built once and cached. Later changes to Items show up only when
             ' forceReload is True.
@@ -52,7 +52,7 @@ Public Class FileCategories
                     Next
                 Next
                 _allExtensions.Sort(Function(a As FileExtension, b As FileExtension)
-                                        Return String.Compare(a.FileExt, b.FileExt)
+                                        Return String.Compare(a.Extension, b.Extension)
                                     End Function)
             End If
 
@@ -76,7 +76,7 @@ Public Class FileCategories
         End If
         ' This stays False if reading or deserializing throws, so a later Load tries again.
         _IsLoaded = False
-        Dim fileCatPathName As String = Me.GetFilePathName()
+        Dim fileCatPathName As String = Me.FileName()
         ' If the user copy is missing, this falls back to the shipped defaults in the application
         ' subdirectory.
         If Not File.Exists(fileCatPathName) Then
@@ -106,14 +106,14 @@ Public Class FileCategories
         Dim xmlSerializer As XmlSerializer = New XmlSerializer(GetType(FileCategories))
         ' This always writes the user copy in app data and replaces any existing file. The shipped
         ' defaults are never written.
-        Using streamW As FileStream = File.Open(Me.GetFilePathName(), FileMode.Create)
+        Using streamW As FileStream = File.Open(Me.FileName(), FileMode.Create)
             xmlSerializer.Serialize(streamW, Me)
             streamW.Close()
         End Using
         Return True
     End Function
 
-    Public Function GetFilePathName() As String
+    Public Function FileName() As String
         Return Path.Combine(AppPaths.GetAppDataDirectory(), XmlFileName)
     End Function
 
@@ -125,5 +125,13 @@ Public Class FileCategories
         _itemCount += 1
         Return _itemCount
     End Function
+
+    ''' <summary>
+    ''' Empties the list and the cached extensions, as AppState.ReleaseAll does on the way out.
+    ''' </summary>
+    Public Sub Dispose()
+        Me.Items.Clear()
+        _allExtensions = Nothing
+    End Sub
 End Class
 End Namespace

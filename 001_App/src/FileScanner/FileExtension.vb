@@ -2,7 +2,7 @@ Namespace FileScanner
 <Serializable()>
 Public Class FileExtension
     ''' <summary>
-    ''' Starts empty, but LoadItems sets Nothing here when the Extension element is missing from an
+    ''' Starts empty, but Load sets Nothing here when the Extension element is missing from an
     ''' entry.
     ''' </summary>
     Private _Extension As String = String.Empty

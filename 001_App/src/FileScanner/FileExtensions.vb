@@ -22,7 +22,7 @@ Public Class FileExtensions
         End Get
     End Property
 
-    Public Function LoadItems(Optional ByVal forceReload As Boolean = False) As Boolean
+    Public Function Load(Optional ByVal forceReload As Boolean = False) As Boolean
         If Me.IsLoaded AndAlso Not forceReload Then
             Return True
         End If
@@ -47,6 +47,10 @@ Public Class FileExtensions
         _IsLoaded = True
         Return True
     End Function
+
+    Public Sub Dispose()
+        Me.ClearItems()
+    End Sub
 
     Public Sub ClearItems()
         ' Empties the list in place, so any caller holding the Items reference sees it emptied.

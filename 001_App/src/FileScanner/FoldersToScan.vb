@@ -58,20 +58,20 @@ Public Class FoldersToScan
             Dim folder As FolderToScan
             If Directory.Exists(rootFolder) Then
                 folder = New FolderToScan()
-                folder.Path = rootFolder
+                folder.FolderName = rootFolder
                 Me.Items.Add(folder)
                 folder = New FolderToScan()
-                folder.Path = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Windows)
+                folder.FolderName = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Windows)
                 Me.ExcludedFolders.Add(folder)
                 folder = New FolderToScan()
-                folder.Path = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles)
+                folder.FolderName = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles)
                 Me.ExcludedFolders.Add(folder)
                 folder = New FolderToScan()
-                folder.Path = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System)
+                folder.FolderName = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System)
                 Me.ExcludedFolders.Add(folder)
             Else
                 folder = New FolderToScan()
-                folder.Path = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments)
+                folder.FolderName = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments)
                 Me.Items.Add(folder)
             End If
 
@@ -116,6 +116,13 @@ Public Class FoldersToScan
         End Try
         Return True
     End Function
+    ''' <summary>
+    ''' Empties both lists, as AppState.ReleaseAll does on the way out.
+    ''' </summary>
+    Public Sub Dispose()
+        Me.Items.Clear()
+        Me.ExcludedFolders.Clear()
+    End Sub
     Private Const XmlFileName As String = "FoldersToScan.xml"
     Private Function GetFilePath() As String
         Return Path.Combine(App.AppPaths.GetAppDataDirectory(), XmlFileName)

@@ -4,6 +4,7 @@ Public Class FoundFile
     Public Property FileName As String = String.Empty
     Public Property Extension As String = String.Empty
     Public Property LastWriteTime As DateTime = New DateTime
+    Public Property [ReadOnly] As Boolean = False
     Public Property Hidden As Boolean = False
     Public Property System As Boolean = False
     Public Property FileSizeInBytes As UInt32 = 0

@@ -39,7 +39,7 @@ Public Class HelpHelper
 
 		Catch ex As System.Exception
 			' Failures are reported and returned as False rather than thrown.
-			ErrorReporter.HandleException(ex)
+			ErrorReporter.ReportException(ex)
 			Return False
 		Finally
 			' Runs on success and failure, so the wait cursor is always reset.

@@ -68,5 +68,16 @@ Public Class Language
         End Set
     End Property
 
+    ''' <summary>
+    ''' Fills the four properties from the culture: its name, language code, display name and
+    ''' native name.
+    ''' </summary>
+    Public Sub SetLanguageCultureAndIdText(ByVal culture As Globalization.CultureInfo)
+        Me.NameCulture = culture.Name
+        Me.TwoLetterISOLanguageName = culture.TwoLetterISOLanguageName
+        Me.DisplayName = culture.DisplayName
+        Me.NativeName = culture.NativeName
+    End Sub
+
 End Class
 End Namespace

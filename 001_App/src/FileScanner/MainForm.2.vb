@@ -23,11 +23,6 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Private WithEvents BannerDownload As App.BannerDownloader
     ''' <summary>
-    ''' Both flags start False when the form is created.
-    ''' </summary>
-    Private Property HasScanned As Boolean
-    Private Property IsBannerLoaded As Boolean
-    ''' <summary>
     ''' Until assigned, this holds Date's default of midnight on 1 January of year 1, which compares
     ''' earlier than any real run time.
     ''' </summary>

@@ -49,7 +49,7 @@ Partial Friend NotInheritable Class MainForm
 
                 Me.Cursor = Cursors.WaitCursor
                 Me.LoadSkinNames()
-                Me.GlobalHotKeyTextEdit.Text = AppState.HotKey.KeyText
+                Me.GlobalHotKeyTextEdit.Text = AppState.HotKey.DisplayText
                 Me.RefreshGrids(EmbeddedData.ReadInt32(5236) <> 0)
                 Me.RefreshFilesView(EmbeddedData.ReadInt32(5240) <> 0, EmbeddedData.ReadInt32(5244))
 
@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class MainForm
                 ' The grid is bound only on the first visit. Later visits reload the extensions,
                 ' but the grid keeps the list it was first given.
                 If Me.AvailableExtensionsGridControl.DataSource Is Nothing Then
-                    Me.AvailableExtensionsGridControl.DataSource = AppState.FileExtensions.ToList()
+                    Me.AvailableExtensionsGridControl.DataSource = AppState.FileExtensions.Items
                     Me.AvailableExtensionsGridView.Columns(StringTable.ReadString(4190)).BestFit()
                 End If
 
@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class MainForm
 
         ElseIf pageName = Me.HelpTabPage.Name Then
 
-            HelpContent.Load(Me.HelpTabPage)
+            HelpHelper.LoadHelpDocReader(Me.HelpTabPage)
 
         ElseIf pageName = Me.InfoTabPage.Name Then
 
@@ -90,8 +90,8 @@ Partial Friend NotInheritable Class MainForm
     End Sub
     Private Sub OnRefreshRequested(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' Nothing is done once a scan has happened. Otherwise the timer state is set before the
-        ' banner is checked or loaded.
+        ' Nothing is done while a scan runs. Otherwise the timer state is set before the banner is
+        ' checked or loaded.
         If Me.HasScanned Then Exit Sub
 
         If Me.IsBannerLoaded Then

@@ -14,18 +14,6 @@ Partial Friend NotInheritable Class MainForm
 
 #Region " Member variables"
 
-    ''' <summary>
-    ''' Indicates whether a scan is running.
-    ''' </summary>
-    ''' <remarks></remarks>
-    Private HasScanned As Boolean
-
-    ''' <summary>
-    ''' The date of the last scan.
-    ''' </summary>
-    ''' <remarks></remarks>
-    Private LastRunTime As Date
-
 #End Region
 
 #Region " Private methods"
@@ -62,7 +50,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Handles the TextChanged event of the filter box.
+    ''' Handles the Click event of the open file button.
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub OnFilterTextChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -115,9 +103,9 @@ Partial Friend NotInheritable Class MainForm
             ' Only the first nine categories are formatted with their position. From the tenth on,
             ' the description is used unchanged.
             If index > 9 Then
-                displayText = category.Description
+                displayText = category.Name
             Else
-                displayText = String.Format("", index, category.Description)
+                displayText = String.Format("", index, category.Name)
             End If
 
             newItem = New RadioGroupItem()
@@ -219,12 +207,12 @@ Partial Friend NotInheritable Class MainForm
         Scanner = New DirectoryScanner()
         Dim selectedExtension As FileExtension
 
-        For Each folderToScan As FolderToScan In AppState.FoldersToScan.IncludedFolders
-            Scanner.StartDirectories.Add(folderToScan.FolderPath)
+        For Each folderToScan As FolderToScan In AppState.FoldersToScan.Items
+            Scanner.StartDirectories.Add(folderToScan.FolderName)
         Next
 
         For Each folderToExclude As FolderToScan In AppState.FoldersToScan.ExcludedFolders
-            Scanner.ExcludeFolders.Add(folderToExclude.FolderPath)
+            Scanner.ExcludeFolders.Add(folderToExclude.FolderName)
         Next
 
         selectedExtension = AppState.FileCategories.GetExtensions(False).Find(New Predicate(Of FileExtension)(AddressOf IsExtensionMatch))
@@ -232,10 +220,10 @@ Partial Friend NotInheritable Class MainForm
         ' The filter is left empty only when the matched extension is named "All"
         ' (case-insensitive). Otherwise every extension from GetExtensions(False) is added in
         ' lower case.
-        If selectedExtension IsNot Nothing AndAlso String.Compare(selectedExtension.Name, "All", True) = 0 Then
+        If selectedExtension IsNot Nothing AndAlso String.Compare(selectedExtension.Extension, "All", True) = 0 Then
         Else
             For Each extension As FileExtension In AppState.FileCategories.GetExtensions(False)
-                Scanner.FileExtensions.Add(extension.Name.ToLower())
+                Scanner.FileExtensions.Add(extension.Extension.ToLower())
             Next
         End If
 
@@ -265,6 +253,16 @@ Partial Friend NotInheritable Class MainForm
 
         Return True
 
+    End Function
+
+    ''' <summary>
+    ''' Matches the extension entry named "All" (case-insensitive), which stands for every file
+    ''' type.
+    ''' </summary>
+    ''' <param name="ext">Extension to test</param>
+    ''' <remarks></remarks>
+    Private Function IsExtensionMatch(ByVal ext As FileExtension) As Boolean
+        Return String.Compare(ext.Extension, "All", True) = 0
     End Function
 
 #End Region

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class MainForm
 
 #Region " Event Handlers "
 
-    Private Sub RunScan(ByVal Cancelled As Boolean) Handles Scanner.OnCompleted
+    Private Sub RunScan(ByVal Cancelled As Boolean) Handles Scanner.ScanCompleted
         ' The shared list is cleared and refilled under AppState.SyncRoot, so code locking the
         ' same object never sees it half replaced.
         SyncLock AppState.SyncRoot
@@ -45,16 +45,16 @@ Partial Friend NotInheritable Class MainForm
                                     Math.Round(Scanner.ElapsedMilliseconds / 1000, 1).ToString("#.#")))
 
         ' Counts and elapsed time are read above before the results are cleared. Assigning Nothing
-        ' to this WithEvents field also detaches OnCompleted and OnProgress.
+        ' to this WithEvents field also detaches ScanCompleted and ScanProgress.
         Scanner.ClearResults()
         Scanner = Nothing
 
         ScanButton.Text = My.Resources.StartScan
         ScanButton.Image = My.Resources.ScanImage
-        HasScanned = True
+        HasScanned = False
     End Sub
 
-    Private Sub ReportProgress(ByVal FoundFiles As Integer, ByVal Folders As Integer, ByVal Milliseconds As Long) Handles Scanner.OnProgress
+    Private Sub ReportProgress(ByVal FoundFiles As Integer, ByVal Folders As Integer, ByVal Milliseconds As Long) Handles Scanner.ScanProgress
         ' Progress lines show LastRunTime rather than the current time.
         SetStatusText(String.Format(My.Resources.ScanStatusFormat, _
                                     "Scanning...", _
@@ -71,10 +71,10 @@ Partial Friend NotInheritable Class MainForm
             Cursor.Current = Cursors.WaitCursor
             Dim SponsorFolder As String = SponsorInfo.FindSponsorFolder()
             If Directory.Exists(SponsorFolder) Then
-                Dim Loaded As Boolean = ShowFolderPreview(InfoTabPage, SponsorFolder)
+                Dim Loaded As Boolean = HelpHelper.LoadHelpDocReader(InfoTabPage, SponsorFolder)
             End If
         Catch ex As Exception
-            ErrorReporter.HandleError(ex)
+            ErrorReporter.ReportException(ex)
         Finally
             ' The cursor is restored here even when the preview throws.
             Cursor.Current = Cursors.Default

@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class MainForm
             If fileCategory IsNot Nothing Then
                 Dim extensions As New System.Text.StringBuilder("")
                 Dim foundExtension As Boolean = EmbeddedData.ReadInt32(5632) <> 0
-                For Each extension As FileExtension In fileCategory.Extensions
+                For Each extension As FileExtension In fileCategory.FileExtensions
                     ' A matching entry ends the loop. The flag it sets decides below whether an
                     ' extension filter is built at all.
                     If String.Compare(extension.Extension, StringTable.ReadString(19492), EmbeddedData.ReadInt32(5636) <> 0) = EmbeddedData.ReadInt32(5640) Then
@@ -138,10 +138,10 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Public Sub UpdateStatusLabel()
         If AppState.FoundFiles.Items.Count = EmbeddedData.ReadInt32(5696) Then
-            StatusLabel.Text = EmptyGridText
+            StatusLabel.Text = StringResources.NoFilesLoadedPressScanFilesToScanYourDrive
         Else
             Dim label As LabelControl = StatusLabel
-            Dim countFormat As String = FoundFilesCountText
+            Dim countFormat As String = StringResources.FilteredX0FileSOfX1Files
             ' This counts the rows left after filtering, while the total counts every found file.
             Dim rowCount As Integer = FileGridView.RowCount
             Dim rowCountText As String = rowCount.ToString(StringTable.ReadString(19505))

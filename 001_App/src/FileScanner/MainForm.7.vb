@@ -6,8 +6,6 @@ Namespace FileScanner
     Partial Friend NotInheritable Class MainForm
         Inherits BaseForm
 
-        Private Property IsBannerLoaded As Boolean
-
         Public Sub UpdateBanner(ByVal showBanner As Boolean)
             Dim b As Banner = AppState.Banner
 
@@ -15,16 +13,16 @@ Namespace FileScanner
 
                 ' Len returns 0 for Nothing, so an unset path takes the same branch as an empty
                 ' one.
-                If Len(b.Image) > EmbeddedData.ReadInt32(5700) AndAlso File.Exists(b.Image) Then
+                If Len(b.ImagePathName) > EmbeddedData.ReadInt32(5700) AndAlso File.Exists(b.ImagePathName) Then
                     ' LoadAsync loads in the background, so the image appears after this method
                     ' returns.
-                    BannerPicture.LoadAsync(b.Image)
+                    BannerPicture.LoadAsync(b.ImagePathName)
                 Else
                     BannerPicture.Image = Nothing
                 End If
 
-                If Len(b.Align) > EmbeddedData.ReadInt32(5704) Then
-                    Dim Align As String = b.Align
+                If Len(b.ImageAlignment) > EmbeddedData.ReadInt32(5704) Then
+                    Dim Align As String = b.ImageAlignment
                     ' The third argument is the ignoreCase flag, so case sensitivity depends on
                     ' the stored value.
                     If String.Compare(Align, StringTable.ReadString(305), EmbeddedData.ReadInt32(5708) <> 0) = EmbeddedData.ReadInt32(5712) Then
@@ -41,13 +39,13 @@ Namespace FileScanner
                 End If
 
                 ' This flag is changed only when a gradient image loads, and it decides below
-                ' whether b.Color is applied or the colour is reset.
+                ' whether b.BackgroundColor is applied or the colour is reset.
                 Dim IsEmpty As Boolean = EmbeddedData.ReadInt32(5752) <> 0
-                If Len(b.Gradient) > EmbeddedData.ReadInt32(5756) AndAlso File.Exists(b.Gradient) Then
+                If Len(b.BackgroundImagePathName) > EmbeddedData.ReadInt32(5756) AndAlso File.Exists(b.BackgroundImagePathName) Then
                     Dim Gradient As Image = Nothing
                     ' Image.FromFile keeps the gradient file locked for as long as this image is
                     ' in use.
-                    Gradient = Image.FromFile(b.Gradient)
+                    Gradient = Image.FromFile(b.BackgroundImagePathName)
                     If Gradient IsNot Nothing Then
                         BannerPicture.BackgroundImageLayout = CType(EmbeddedData.ReadInt32(5760), ImageLayout)
                         BannerPicture.BackgroundImage = Gradient
@@ -58,12 +56,12 @@ Namespace FileScanner
                     End If
                 End If
 
-                If IsEmpty = False AndAlso Len(b.Color) > EmbeddedData.ReadInt32(5768) Then
+                If IsEmpty = False AndAlso Len(b.BackgroundColor) > EmbeddedData.ReadInt32(5768) Then
                     ' A new Color equals Color.Empty, so a value FromHtml cannot parse leaves the
                     ' current back colour unchanged.
                     Dim c As Color = New Color()
                     Try
-                        c = ColorTranslator.FromHtml(b.Color)
+                        c = ColorTranslator.FromHtml(b.BackgroundColor)
                     Catch ex As Exception
                     End Try
                     If Not c.IsEmpty Then
@@ -202,7 +200,7 @@ Namespace FileScanner
 
         Public Sub AddScanFolder(ByVal folderName As String)
             If Len(folderName) > EmbeddedData.ReadInt32(5868) Then
-                Dim FoldersToScan As List(Of FolderToScan) = AppState.FoldersToScan.Folders
+                Dim FoldersToScan As List(Of FolderToScan) = AppState.FoldersToScan.Items
 
                 ' No duplicate check is made, so picking the same folder twice lists it twice.
                 Dim item As FolderToScan = New FolderToScan()
@@ -218,7 +216,7 @@ Namespace FileScanner
         Public Sub AddFolder(ByVal folderName As String)
             ' Despite its name, this removes the first folder whose name matches exactly;
             ' duplicates stay in the list.
-            Dim removed As Boolean = AppState.FoldersToScan.Folders.Remove(AppState.FoldersToScan.Folders.Find(Function(fs) fs.FolderName = folderName))
+            Dim removed As Boolean = AppState.FoldersToScan.Items.Remove(AppState.FoldersToScan.Items.Find(Function(fs) fs.FolderName = folderName))
             Dim result As Boolean = AppState.FoldersToScan.Save()
             RefreshGrids(EmbeddedData.ReadInt32(5876) <> 0)
         End Sub
@@ -227,19 +225,19 @@ Namespace FileScanner
             ' Load runs first so the lists are current before they are bound.
             Dim changed As Boolean = AppState.FoldersToScan.Load(reload)
             If FoldersGrid.DataSource Is Nothing Then
-                FoldersGrid.DataSource = AppState.FoldersToScan.Folders
+                FoldersGrid.DataSource = AppState.FoldersToScan.Items
             End If
             If reload Then
-                FoldersGrid.DataSource = AppState.FoldersToScan.Folders
+                FoldersGrid.DataSource = AppState.FoldersToScan.Items
                 ' List(Of T) raises no change notifications, so the grid only shows edits after
                 ' RefreshData.
                 FoldersToScanGridView.RefreshData()
             End If
             If FilesGrid.DataSource Is Nothing Then
-                FilesGrid.DataSource = AppState.FoldersToScan.Files
+                FilesGrid.DataSource = AppState.FoldersToScan.ExcludedFolders
             End If
             If reload Then
-                FilesGrid.DataSource = AppState.FoldersToScan.Files
+                FilesGrid.DataSource = AppState.FoldersToScan.ExcludedFolders
                 FilesView.RefreshData()
             End If
         End Sub

@@ -14,7 +14,7 @@ Namespace FileScanner
             If Len(folderPath) > EmbeddedData.ReadInt32(5880) Then
                 Dim folders As List(Of FolderToScan) = AppState.FoldersToScan.Items
                 Dim folder As New FolderToScan()
-                folder.Path = folderPath
+                folder.FolderName = folderPath
                 folders.Add(folder)
                 AppState.FoldersToScan.Save()
                 RefreshGrids(EmbeddedData.ReadInt32(5884) <> 0)

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class MainForm
             Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = CategoryValue)
 
             If category IsNot Nothing Then
-                FileCategoryExtensionsGridControl.DataSource = category.Extensions
+                FileCategoryExtensionsGridControl.DataSource = category.FileExtensions
                 FileCategoryExtensionsGridView.PopulateColumns()
                 ' PopulateColumns rebuilds the columns from the bound list, so sorting and best
                 ' fit must be applied again after every rebind.
@@ -41,14 +41,14 @@ Partial Friend NotInheritable Class MainForm
                 Dim description As String = CStr(AvailableExtensionsGridView.GetRowCellValue(rowHandle, App.StringTable.ReadString(4209)))
 
                 Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = CategoryLimit)
-                Dim existing As FileExtension = category.Extensions.Find(Function(item As FileExtension) item.ExtensionText = Extension)
+                Dim existing As FileExtension = category.FileExtensions.Find(Function(item As FileExtension) item.Extension = Extension)
 
                 ' Each extension text appears at most once per category. Adding one that already
                 ' exists only updates its description.
                 If existing Is Nothing Then
-                    category.Extensions.Add(New FileExtension With {.ExtensionText = Extension, .ExtensionDescription = description})
+                    category.FileExtensions.Add(New FileExtension With {.Extension = Extension, .Description = description})
                 Else
-                    existing.ExtensionDescription = description
+                    existing.Description = description
                 End If
             Next
 
@@ -68,10 +68,10 @@ Partial Friend NotInheritable Class MainForm
 
                 If category IsNot Nothing Then
                     Dim ExtensionText As String = Trim(CustomExtensionTextEdit.Text)
-                    Dim existing As FileExtension = category.Extensions.Find(Function(item As FileExtension) item.ExtensionText = ExtensionText)
+                    Dim existing As FileExtension = category.FileExtensions.Find(Function(item As FileExtension) item.Extension = ExtensionText)
 
                     If existing Is Nothing Then
-                        category.Extensions.Add(New FileExtension With {.ExtensionText = ExtensionText, .ExtensionDescription = String.Empty})
+                        category.FileExtensions.Add(New FileExtension With {.Extension = ExtensionText, .Description = String.Empty})
                         Dim saveOK As Boolean = App.AppState.FileCategories.Save()
                     End If
 
@@ -100,9 +100,9 @@ Partial Friend NotInheritable Class MainForm
 
             For Each Pattern As String In selectedExtensions
                 Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = Limit)
-                Dim extension As FileExtension = category.Extensions.Find(Function(item As FileExtension) item.ExtensionText = Pattern)
+                Dim extension As FileExtension = category.FileExtensions.Find(Function(item As FileExtension) item.Extension = Pattern)
                 ' If no match is found, Remove gets Nothing, returns False and changes nothing.
-                Dim removed As Boolean = category.Extensions.Remove(extension)
+                Dim removed As Boolean = category.FileExtensions.Remove(extension)
             Next
 
             Dim saveOK As Boolean = App.AppState.FileCategories.Save()

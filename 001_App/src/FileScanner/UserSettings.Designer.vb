@@ -35,12 +35,12 @@ Friend NotInheritable Class UserSettings
      Global.System.Configuration.SettingsManageabilityAttribute(Global.System.Configuration.SettingsManageability.Roaming), _
      Global.System.Configuration.SettingsProviderAttribute(GetType(Global.App.LocalSettingsProvider)), _
      Global.System.Configuration.DefaultSettingValueAttribute("Office 2010 Silver")> _
-    Public Property AppearanceSkin() As String
+    Public Property Skin() As String
         Get
-            Return CType(Me("AppearanceSkin"), String)
+            Return CType(Me("Skin"), String)
         End Get
         Set(ByVal value As String)
-            Me("AppearanceSkin") = value
+            Me("Skin") = value
         End Set
     End Property
 
@@ -63,12 +63,12 @@ Friend NotInheritable Class UserSettings
      Global.System.Configuration.SettingsManageabilityAttribute(Global.System.Configuration.SettingsManageability.Roaming), _
      Global.System.Configuration.SettingsProviderAttribute(GetType(Global.App.LocalSettingsProvider)), _
      Global.System.Configuration.DefaultSettingValueAttribute("True")> _
-    Public Property MinimizeOnFileOpen() As Boolean
+    Public Property MinimizeOnOpen() As Boolean
         Get
-            Return CType(Me("MinimizeOnFileOpen"), Boolean)
+            Return CType(Me("MinimizeOnOpen"), Boolean)
         End Get
         Set(ByVal value As Boolean)
-            Me("MinimizeOnFileOpen") = value
+            Me("MinimizeOnOpen") = value
         End Set
     End Property
 
@@ -77,12 +77,12 @@ Friend NotInheritable Class UserSettings
      Global.System.Configuration.SettingsManageabilityAttribute(Global.System.Configuration.SettingsManageability.Roaming), _
      Global.System.Configuration.SettingsProviderAttribute(GetType(Global.App.LocalSettingsProvider)), _
      Global.System.Configuration.DefaultSettingValueAttribute("")> _
-    Public Property UICulture() As String
+    Public Property Language() As String
         Get
-            Return CType(Me("UICulture"), String)
+            Return CType(Me("Language"), String)
         End Get
         Set(ByVal value As String)
-            Me("UICulture") = value
+            Me("Language") = value
         End Set
     End Property
 
@@ -111,6 +111,48 @@ Friend NotInheritable Class UserSettings
         End Get
         Set(ByVal value As String)
             Me("GlobalHotKey") = value
+        End Set
+    End Property
+
+    <Global.System.Configuration.UserScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.SettingsManageabilityAttribute(Global.System.Configuration.SettingsManageability.Roaming), _
+     Global.System.Configuration.SettingsProviderAttribute(GetType(Global.App.LocalSettingsProvider)), _
+     Global.System.Configuration.DefaultSettingValueAttribute("False")> _
+    Public Property AutoPreview() As Boolean
+        Get
+            Return CType(Me("AutoPreview"), Boolean)
+        End Get
+        Set(ByVal value As Boolean)
+            Me("AutoPreview") = value
+        End Set
+    End Property
+
+    <Global.System.Configuration.UserScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.SettingsManageabilityAttribute(Global.System.Configuration.SettingsManageability.Roaming), _
+     Global.System.Configuration.SettingsProviderAttribute(GetType(Global.App.LocalSettingsProvider)), _
+     Global.System.Configuration.DefaultSettingValueAttribute("True")> _
+    Public Property IncludeSubfolders() As Boolean
+        Get
+            Return CType(Me("IncludeSubfolders"), Boolean)
+        End Get
+        Set(ByVal value As Boolean)
+            Me("IncludeSubfolders") = value
+        End Set
+    End Property
+
+    <Global.System.Configuration.UserScopedSettingAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Configuration.SettingsManageabilityAttribute(Global.System.Configuration.SettingsManageability.Roaming), _
+     Global.System.Configuration.SettingsProviderAttribute(GetType(Global.App.LocalSettingsProvider)), _
+     Global.System.Configuration.DefaultSettingValueAttribute("True")> _
+    Public Property UpgradeRequired() As Boolean
+        Get
+            Return CType(Me("UpgradeRequired"), Boolean)
+        End Get
+        Set(ByVal value As Boolean)
+            Me("UpgradeRequired") = value
         End Set
     End Property
 

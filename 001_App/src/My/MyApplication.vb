@@ -38,8 +38,8 @@ Namespace My
                 Dim languageList As Languages = New Languages()
                 Dim loaded As Boolean = languageList.Load(EmbeddedData.ReadInt32(8) <> 0)
                 For Each item As Language In languageList.Items
-                    If String.Compare(item.Culture, My.Application.UICulture.Name, EmbeddedData.ReadInt32(12) <> 0) = EmbeddedData.ReadInt32(16) Then
-                        My.Settings.Language = item.Culture
+                    If String.Compare(item.NameCulture, My.Application.UICulture.Name, EmbeddedData.ReadInt32(12) <> 0) = EmbeddedData.ReadInt32(16) Then
+                        My.Settings.Language = item.NameCulture
                         My.Settings.Save()
                         My.Application.ChangeUICulture(My.Settings.Language)
                         Exit For
@@ -48,8 +48,8 @@ Namespace My
                 ' The language-code pass runs only if the exact-culture pass saved nothing.
                 If Len(My.Settings.Language) = EmbeddedData.ReadInt32(20) Then
                     For Each item As Language In languageList.Items
-                        If String.Compare(item.Code, My.Application.UICulture.TwoLetterISOLanguageName, EmbeddedData.ReadInt32(24) <> 0) = EmbeddedData.ReadInt32(28) Then
-                            My.Settings.Language = item.Culture
+                        If String.Compare(item.TwoLetterISOLanguageName, My.Application.UICulture.TwoLetterISOLanguageName, EmbeddedData.ReadInt32(24) <> 0) = EmbeddedData.ReadInt32(28) Then
+                            My.Settings.Language = item.NameCulture
                             My.Settings.Save()
                             My.Application.ChangeUICulture(My.Settings.Language)
                             Exit For

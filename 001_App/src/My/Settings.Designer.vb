@@ -17,7 +17,7 @@ Namespace My
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
     Private Shared Sub AutoSaveSettings(ByVal sender As Global.System.Object, ByVal e As Global.System.EventArgs)
         If My.Application.SaveMySettingsOnExit Then
-            Global.App.Settings.Save()
+            Global.My.Settings.Save()
         End If
     End Sub
 #End If
@@ -54,16 +54,16 @@ Namespace My
     End Class
 End Namespace
 
-Namespace App
+Namespace My
     
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
     Friend Module AppSettingsModule
         
         <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
-        Friend ReadOnly Property Settings() As Global.My.MySettings
+        Friend ReadOnly Property Settings() As Global.FileScanner.UserSettings
             Get
-                Return Global.My.MySettings.Default
+                Return Global.FileScanner.UserSettings.Default
             End Get
         End Property
     End Module

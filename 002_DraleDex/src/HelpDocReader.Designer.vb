@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class HelpControl
+Partial Class HelpDocReader
     Inherits DraleDex.BaseUserControl
 
     'UserControl overrides dispose to clean up the component list.
@@ -141,7 +141,7 @@ Partial Class HelpControl
         Me.wbHelp.Size = New System.Drawing.Size(434, 232)
         Me.wbHelp.TabIndex = 4
         '
-        'HelpControl
+        'HelpDocReader
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -150,7 +150,7 @@ Partial Class HelpControl
         Me.Controls.Add(Me.barDockControlRight)
         Me.Controls.Add(Me.barDockControlBottom)
         Me.Controls.Add(Me.barDockControlTop)
-        Me.Name = "HelpControl"
+        Me.Name = "HelpDocReader"
         Me.Size = New System.Drawing.Size(434, 308)
         CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
