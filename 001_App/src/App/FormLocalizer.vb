@@ -93,14 +93,12 @@ Namespace App
         End Sub
 
         ''' <summary>
-        ''' The same pass over the controls of one form, under the name the forms call.
+        ''' The pass of ApplyToOpenForms over the controls of one form.
         ''' </summary>
-        Friend NotInheritable Class Translator
-            Friend Shared Sub TranslateForm(frm As Form)
-                Dim FormsAtArray() As String = {StringTable.ReadString(8825), StringTable.ReadString(8834), StringTable.ReadString(8849), StringTable.ReadString(8870), StringTable.ReadString(8893)}
-                SubToChangeAllControlsOnForm(frm, FormsAtArray)
-            End Sub
-        End Class
+        Friend Sub TranslateForm(frm As Form)
+            Dim FormsAtArray() As String = {StringTable.ReadString(8825), StringTable.ReadString(8834), StringTable.ReadString(8849), StringTable.ReadString(8870), StringTable.ReadString(8893)}
+            SubToChangeAllControlsOnForm(frm, FormsAtArray)
+        End Sub
 
     End Module
 #End Region

@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class MainForm
 
         Me.StatusBarItemVersion.Caption = My.Resources.VersionCaption & My.Application.Info.Version.ToString()
         Me.InfoTabPage.Text = SponsorInfo.GetBannerText()
-        Translator.TranslateForm(Me)
+        App.FormLocalizer.TranslateForm(Me)
 
     End Sub
     Private Sub OnRefreshRequested(ByVal sender As Object, ByVal e As System.EventArgs)
