@@ -72,6 +72,41 @@ Public Class DraleDexTests
         End Using
     End Sub
 
+    ''' <summary>A row of the grid, as in the DraleDex example.</summary>
+    Public Class FileRow
+        Public Property Name As String
+        Public Property Extension As String
+        Public Property Size As Integer
+    End Class
+
+    ''' <summary>The Name of each row the grid shows, in order.</summary>
+    Private Shared Function ShownNames(ByVal gridFilter As DraleDex.GridFilterControl) As String()
+        Return Enumerable.Range(0, gridFilter.GridViewControl.RowCount).Select(Function(row) CStr(gridFilter.GridViewControl.GetRowCellValue(row, "Name"))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub FilterBoxNarrowsTheRowsAndClearFilterBringsThemBack()
+        Dim gridFilter As New DraleDex.GridFilterControl()
+        gridFilter.GridControl.DataSource = New List(Of FileRow) From {
+            New FileRow With {.Name = "report", .Extension = ".docx", .Size = 48213},
+            New FileRow With {.Name = "budget", .Extension = ".xlsx", .Size = 20377},
+            New FileRow With {.Name = "holiday", .Extension = ".JPG", .Size = 1583020},
+            New FileRow With {.Name = "notes", .Extension = ".txt", .Size = 912}}
+        Using host As Form = ShowOnForm(gridFilter)
+            gridFilter.FilterTextbox.Text = "jpG"
+            Assert.Equal({"holiday"}, ShownNames(gridFilter))
+            gridFilter.FilterTextbox.Text = "O"
+            Assert.Equal({"report", "holiday", "notes"}, ShownNames(gridFilter))
+            gridFilter.FilterTextbox.Text = "037"
+            Assert.Equal({"budget"}, ShownNames(gridFilter))
+
+            gridFilter.ClearFilterButton.PerformClick()
+            Assert.Equal(String.Empty, gridFilter.FilterTextbox.Text)
+            Assert.Equal({"report", "budget", "holiday", "notes"}, ShownNames(gridFilter))
+            Assert.True(gridFilter.FilterTextbox.Focused)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub HelpDocReaderEnablesPrintingOnlyWhenGivenADocument()
         Dim page As String = Path.Combine(Path.GetTempPath(), "DraleDexTests.html")

@@ -108,6 +108,25 @@ Public Class GridFilterControl
 
 #End Region
 
+#Region " Filter box events "
+
+    ''' <summary>
+    ''' Keeps the rows where one of the shown columns contains the typed text; an empty box shows all.
+    ''' </summary>
+    Private Sub FilterTextbox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilterTextbox.TextChanged
+        Me.GridViewMain.ApplyFindFilter(Me.FilterTextbox.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Empties the filter box, which shows all rows again, and gives it the focus back.
+    ''' </summary>
+    Private Sub ClearFilterButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearFilterButton.Click
+        Me.FilterTextbox.Text = String.Empty
+        Me.FilterTextbox.Focus()
+    End Sub
+
+#End Region
+
 #Region " Initialisation "
 
     ''' <summary>

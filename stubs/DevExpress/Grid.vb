@@ -320,7 +320,8 @@ End Class
 
 ''' <summary>
 ''' The rows and columns of a GridControl. Row handles are 0-based positions in the rows shown, that
-''' is the bound list's rows in list order after ActiveFilterString and the columns' SortOrder.
+''' is the bound list's rows in list order after ActiveFilterString, the find filter and the columns'
+''' SortOrder.
 ''' </summary>
 Public Class GridView
     Inherits BaseView
@@ -337,6 +338,7 @@ Public Class GridView
     Private Shown As New List(Of GridColumn)()
     Private _FocusedRowHandle As Integer = XtraGrid.GridControl.InvalidRowHandle
     Private _ActiveFilterString As String = String.Empty
+    Private FindFilterText As String = String.Empty
     Private Syncing As Boolean
 
     Public Sub New()
@@ -397,6 +399,15 @@ Public Class GridView
         End Set
     End Property
 
+    ''' <summary>
+    ''' Keeps the rows where the text shown in one of the visible columns contains text, ignoring case,
+    ''' together with ActiveFilterString. Empty shows all rows.
+    ''' </summary>
+    Public Sub ApplyFindFilter(ByVal text As String)
+        Me.FindFilterText = If(text, String.Empty)
+        Me.RefreshData()
+    End Sub
+
     Public Property FocusedRowHandle As Integer
         Get
             Return _FocusedRowHandle
@@ -433,6 +444,7 @@ Public Class GridView
             rows.Add(i)
         Next
         If _ActiveFilterString.Length > 0 Then rows = Me.Filter(rows)
+        If Me.FindFilterText.Length > 0 Then rows = rows.FindAll(Function(row) Me.Shown.Exists(Function(column) Convert.ToString(Me.GetListSourceRowCellValue(row, column)).IndexOf(Me.FindFilterText, StringComparison.CurrentCultureIgnoreCase) >= 0))
         Dim sortColumns As New List(Of GridColumn)()
         For Each column As GridColumn In Me.Columns
             If column.SortOrder <> ColumnSortOrder.None Then sortColumns.Add(column)
