@@ -54,9 +54,14 @@ Public Class DirectoryScannerTests
 
     <Fact>
     Public Sub Scan_ListsChosenExtensions_SkipsExcludedFolderAndTildeFiles()
+        ' 4 GiB and 5 bytes, sparse: its size needs the high part of the size the scan reads.
+        Using big As FileStream = File.Create(Path.Combine(Root, "sub", "big.txt"))
+            big.SetLength(&H100000005L)
+        End Using
         Dim scanner As App.DirectoryScanner = NewScanner("jpg", "txt")
         Assert.False(Run(scanner))
-        Assert.Equal(".h.txt,a.txt,b.JPG,d.txt", Sorted(scanner.FilesFound.Select(Function(f) f.FileName)))
+        Assert.Equal(&H100000005UL, scanner.FilesFound.Single(Function(f) f.FileName = "big.txt").FileSizeInBytes)
+        Assert.Equal(".h.txt,a.txt,b.JPG,big.txt,d.txt", Sorted(scanner.FilesFound.Select(Function(f) f.FileName)))
         Assert.Equal(Sorted({Root, Root & "\sub"}), Sorted(scanner.FoldersFound))
         Dim a As FileScanner.FoundFile = scanner.FilesFound.Single(Function(f) f.FileName = "a.txt")
         Assert.Equal(Root, a.PathName)

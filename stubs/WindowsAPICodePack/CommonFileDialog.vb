@@ -16,6 +16,7 @@ Namespace Microsoft.WindowsAPICodePack.Dialogs
     ''' Base of the common file dialogs.
     ''' </summary>
     Public MustInherit Class CommonFileDialog
+        Implements IDisposable
 
         ''' <summary>
         ''' True only on Windows NT 6 (Vista) or later, where the common item dialogs exist.
@@ -34,6 +35,12 @@ Namespace Microsoft.WindowsAPICodePack.Dialogs
         Public Property FileName As String = String.Empty
 
         Public MustOverride Function ShowDialog() As CommonFileDialogResult
+
+        ''' <summary>
+        ''' Nothing to release: each ShowDialog disposes the Windows Forms dialog it showed.
+        ''' </summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
 
     End Class
 

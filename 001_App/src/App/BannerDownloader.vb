@@ -40,7 +40,7 @@ Friend Event DownloadCompleted As DownloadCompletedHandler
 ''' <remarks></remarks>
 Friend Sub StartDownload()
     If Not Worker.IsBusy Then
-        Stopwatch.Start()
+        Stopwatch.Restart()
         Worker.RunWorkerAsync()
     End If
 End Sub
@@ -91,6 +91,10 @@ Private Sub BackgroundLoop(ByVal sender As Object, ByVal e As System.ComponentMo
         SavePath As String
 
     For Each BannerFile As String In files
+        If Worker.CancellationPending Then
+            e.Cancel = True
+            Exit For
+        End If
         Url = String.Format(BaseUrl, Sponsor, BannerFile)
         Filename = IO.Path.Combine(SaveDirectory, BannerFile)
         Try

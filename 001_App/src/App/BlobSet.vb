@@ -83,10 +83,10 @@ Namespace App
 		Friend Shared Function Parse(ByVal data As Byte()) As BlobSet
 			Dim position As Integer = EmbeddedData.ReadInt32(17724)
 			Dim partOneBytes() As Byte = ByteStream.ReadField(data, position)
-			' Fields are read in constructor parameter order (partOne, second, partTwo, then third
-			' to seventh). Unlike ReadRecord, errors here are not wrapped.
-			Dim secondBytes() As Byte = ByteStream.ReadField(data, position)
+			' Fields are read in the order Serialize writes them (partOne, partTwo, then second to
+			' seventh). Unlike ReadRecord, errors here are not wrapped.
 			Dim partTwoBytes() As Byte = ByteStream.ReadField(data, position)
+			Dim secondBytes() As Byte = ByteStream.ReadField(data, position)
 			Dim thirdBytes() As Byte = ByteStream.ReadField(data, position)
 			Dim fourthBytes() As Byte = ByteStream.ReadField(data, position)
 			Dim fifthBytes() As Byte = ByteStream.ReadField(data, position)
@@ -175,7 +175,7 @@ Namespace App
 				' When the bound check fails, lastPart stays a zero-filled array of fullLength
 				' instead of raising an error.
 				Dim lastPart(fullLength - 1) As Byte
-				If position + fullLength + offset <= data.Length Then
+				If position + fullLength <= data.Length Then
 					SingletonHolder007.Invoke(data, position, lastPart, EmbeddedData.ReadInt32(17904), fullLength)
 					StateHolder097.Invoke(lastPart)
 				End If

@@ -79,8 +79,12 @@ Friend Module AppPaths
 
     Friend Function GetCurrentUserRegistryKey() As Microsoft.Win32.RegistryKey
         ' Creates the key on first use so the writable open below can find it.
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\FileScanner") Is Nothing Then
+        Dim existingKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\FileScanner")
+        If existingKey Is Nothing Then
             Dim skey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\FileScanner")
+            skey.Close()
+        Else
+            existingKey.Close()
         End If
         ' Opened with write access; the caller should close the returned key.
         Return Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\FileScanner", True)

@@ -52,9 +52,8 @@ Friend NotInheritable Class DirectoryScanner
     Friend Sub Start()
         ' A call while a scan is running is ignored.
         If Not Worker.IsBusy() Then
-            ' Stopwatch.Start resumes without resetting, so elapsed time accumulates over
-            ' successive scans.
-            Stopwatch.Start()
+            ' Restart begins each scan's elapsed time at zero.
+            Stopwatch.Restart()
             Worker.RunWorkerAsync()
         End If
 
@@ -183,7 +182,7 @@ Friend NotInheritable Class DirectoryScanner
                                                            fileEntry.LastWriteTime = Date.FromFileTime((CLng(HND.ftLastWriteTime.dwHighDateTime) << 32) Or (HND.ftLastWriteTime.dwLowDateTime))
                                                            fileEntry.ReadOnly = ((HND.dwFileAttributes And &H1) = &H1)
                                                            fileEntry.Hidden = ((HND.dwFileAttributes And &H2) = &H2)
-                                                           fileEntry.FileSizeInBytes = HND.nFileSizeLow
+                                                           fileEntry.FileSizeInBytes = (CULng(HND.nFileSizeHigh) << 32) Or HND.nFileSizeLow
                                                            SyncLock LockObject
                                                                Me.FilesFound.Add(fileEntry)
                                                                Me.FileCount += 1

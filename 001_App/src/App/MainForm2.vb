@@ -31,7 +31,11 @@ Friend NotInheritable Class MainForm2
         ' Finally block still runs.
         Dim st As Stream = Assembly.GetExecutingAssembly().GetManifestResourceStream(resourceName)
         Try
-            Return New Bitmap(st)
+            ' GDI+ reads a bitmap's stream while it is in use, so a copy is returned before the
+            ' stream is disposed.
+            Using streamBitmap As New Bitmap(st)
+                Return New Bitmap(streamBitmap)
+            End Using
         Finally
             If (Not st Is Nothing) Then
 

@@ -20,7 +20,7 @@ Friend NotInheritable Class ShellIconHelper
     <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="DestroyIcon", SetLastError:=True)>
     Private Shared Function DestroyIcon(hIcon As IntPtr) As Integer
     End Function
-
+    <System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="ExtractIcon", CharSet:=System.Runtime.InteropServices.CharSet.Auto)>
     Private Shared Function ExtractIcon(hInst As Integer,
                                         lpszExeFileName As String,
                                         nIconIndex As Integer) As IntPtr
@@ -43,7 +43,7 @@ Friend NotInheritable Class ShellIconHelper
                     ' Only names whose single dot is the first character pass. ".txt" passes, but
                     ' ".tar.gz" and "txtfile" do not.
                     If len = 0 Then
-                        Dim r As Microsoft.Win32.RegistryKey = root.OpenSubKey(subKeyName)
+                        Using r As Microsoft.Win32.RegistryKey = root.OpenSubKey(subKeyName)
                         If Not r Is Nothing Then
                             Dim defaultString As Object = r.GetValue("")
                             If Not defaultString Is Nothing Then
@@ -61,9 +61,9 @@ Friend NotInheritable Class ShellIconHelper
                                     End If
                                     iconPart.Close()
                                 End If
-                                r.Close()
                             End If
                         End If
+                        End Using
                     End If
                 End If
             Next i
@@ -79,7 +79,9 @@ Friend NotInheritable Class ShellIconHelper
             Dim spiltWrap = ParseIconLocation(file)
             Dim handler = ExtractIcon(0, spiltWrap.FileName, spiltWrap.IconIndex)
 
-            Dim resultIcon = Icon.FromHandle(handler)
+            ' The clone keeps the icon usable once the handle it was made from is destroyed.
+            Dim resultIcon = DirectCast(Icon.FromHandle(handler).Clone(), Icon)
+            DestroyIcon(handler)
             Return resultIcon
         Catch ex As Exception
             Trace.WriteLine(ex)
@@ -105,10 +107,10 @@ Friend NotInheritable Class ShellIconHelper
             Dim file_IconIndex As ShellFileInfo = ParseIconLocation(file)
             If getSmallIcon Then
 
-                iconUInt = ExtractIconEx(file_IconIndex.FileName, 0, smallIcons, largIcons, CUInt(1))
+                iconUInt = ExtractIconEx(file_IconIndex.FileName, 0, largIcons, smallIcons, CUInt(1))
 
             Else
-                iconUInt = ExtractIconEx(file_IconIndex.FileName, 0, largIcons, smallIcons, CUInt(1))
+                iconUInt = ExtractIconEx(file_IconIndex.FileName, 0, smallIcons, largIcons, CUInt(1))
 
             End If
             ' ExtractIconEx returns the number of icons extracted, so zero means nothing was
@@ -167,9 +169,11 @@ Friend NotInheritable Class ShellIconHelper
             _file = file
         End If
         If Not String.IsNullOrEmpty(iconStr) Then
-            ' CInt throws when the text after the last space is not numeric, such as in
-            ' "C:\Program Files\app.exe".
-            iconIndex = CInt(iconStr)
+            ' Text after the last space that is not a number, such as in
+            ' "C:\Program Files\app.exe", is part of the file name.
+            If Not Integer.TryParse(iconStr, iconIndex) Then
+                _file = file
+            End If
 
             ' Negative indices are clamped to 0.
             If iconIndex < 1 Then

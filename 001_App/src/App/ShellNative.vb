@@ -5,6 +5,7 @@ Namespace App
 
         'Structure and API function needed to get the System Icon of a particular file
         Private Declare Ansi Function SHGetFileInfo Lib "shell32.dll" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As ShellFileInfo, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
+        Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Integer
 
         ''' <summary>
         ''' Sequential layout keeps the fields in the native SHFILEINFO order. The 260 and 80 sizes
@@ -50,8 +51,11 @@ Namespace App
                         Marshal.SizeOf(fileInfo), SHGFI_ICON Or SHGFI_SMALLICON)
                 End If
 
-                'hIcon will contain the handle to the icon stored in the SHFILEINFO structure
-                Return System.Drawing.Icon.FromHandle(fileInfo.hIcon)
+                'hIcon will contain the handle to the icon stored in the SHFILEINFO structure.
+                'Icon.FromHandle does not own it, so the clone is returned and the handle destroyed.
+                Dim icon As System.Drawing.Icon = DirectCast(System.Drawing.Icon.FromHandle(fileInfo.hIcon).Clone(), System.Drawing.Icon)
+                DestroyIcon(fileInfo.hIcon)
+                Return icon
             Catch ex As Exception
                 Return Nothing
             End Try
@@ -69,7 +73,7 @@ Namespace App
                 ' treats the path as an ordinary file that does not have to exist.
                 result = SHGetFileInfo(
                     filePath, &H80, fileInfo, Marshal.SizeOf(fileInfo),
-                    SHGFI_ICON Or SHGFI_TYPENAME Or SHGFI_USEFILEATTRIBUTES)
+                    SHGFI_TYPENAME Or SHGFI_USEFILEATTRIBUTES)
                 ' Keeps only the text before the first "-". The appended "-" guarantees a match:
                 ' "Text Document" gives InStr 14 and keeps all 13 characters, while "A-B" keeps
                 ' "A".

@@ -97,6 +97,10 @@ Public Class FileCategories
             Items.Sort(Function(a As FileCategory, b As FileCategory)
                            Return String.Compare(a.Name, b.Name)
                        End Function)
+            ' New item ids go on after the highest id among the loaded items.
+            For Each category As FileCategory In Items
+                _itemCount = Math.Max(_itemCount, category.Id)
+            Next
         End If
         _IsLoaded = True
         Return True

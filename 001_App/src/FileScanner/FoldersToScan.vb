@@ -51,7 +51,8 @@ Public Class FoldersToScan
                 Return True
             End If
         End If
-        _IsLoaded = True
+        ' This stays False if reading or deserializing throws, so a later Load tries again.
+        _IsLoaded = False
         Dim FileName As String = GetFilePath()
         If File.Exists(FileName) = False Then
             Dim rootFolder As String = ""

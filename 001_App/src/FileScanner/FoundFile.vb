@@ -7,7 +7,7 @@ Public Class FoundFile
     Public Property [ReadOnly] As Boolean = False
     Public Property Hidden As Boolean = False
     Public Property System As Boolean = False
-    Public Property FileSizeInBytes As UInt32 = 0
+    Public Property FileSizeInBytes As UInt64 = 0
     Private _fileSizeInMegaBytes As Single = 0
     Public ReadOnly Property FileSizeInMegaBytes As Single
         Get

@@ -28,6 +28,8 @@ Friend NotInheritable Class GlobalHotkeySettingsForm
 			AltCheckEdit.Checked = .Alt2
 			ShiftCheckEdit.Checked = .Shift2
 			KeyTextEdit.Text = .KeyName
+			' OK without a key press keeps the current key.
+			NewKeyValue = .Key
 			ErrorMessageLabel.Text = .LastErrorMessage
 		End With
 

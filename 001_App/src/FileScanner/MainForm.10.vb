@@ -51,6 +51,7 @@ Partial Friend NotInheritable Class MainForm
         Dim frm As New GlobalHotkeySettingsForm
         frm.MainForm = Me
         Dim result As DialogResult = frm.ShowDialog()
+        frm.Dispose()
         ' Refreshes the hotkey text once the dialog closes, whatever its result.
         GlobalHotKeyTextEdit.EditValue = AppState.HotKey.DisplayText
     End Sub

@@ -148,6 +148,7 @@ Partial Friend NotInheritable Class MainForm
         If File.Exists(filePath) Then
             Try
                 Dim startedProcess As Process = Process.Start(filePath)
+                If startedProcess IsNot Nothing Then startedProcess.Dispose()
                 If My.Settings.MinimizeOnOpen Then
                     Me.WindowState = FormWindowState.Minimized
                 End If

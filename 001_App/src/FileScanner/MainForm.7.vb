@@ -139,12 +139,14 @@ Namespace FileScanner
                 If CInt(FileDialog.ShowDialog()) = EmbeddedData.ReadInt32(5816) Then
                     FilePath = FileDialog.FileName
                 End If
+                FileDialog.Dispose()
             Else
                 Dim FolderDialog As FolderBrowserDialog = New FolderBrowserDialog()
 
                 If CInt(FolderDialog.ShowDialog()) = EmbeddedData.ReadInt32(5820) Then
                     FilePath = FolderDialog.SelectedPath
                 End If
+                FolderDialog.Dispose()
             End If
 
             If Len(FilePath) > EmbeddedData.ReadInt32(5824) Then
@@ -175,12 +177,14 @@ Namespace FileScanner
                 If CInt(FileDialog.ShowDialog()) = EmbeddedData.ReadInt32(5848) Then
                     FilePath = FileDialog.FileName
                 End If
+                FileDialog.Dispose()
             Else
                 Dim FolderDialog As FolderBrowserDialog = New FolderBrowserDialog()
 
                 If CInt(FolderDialog.ShowDialog()) = EmbeddedData.ReadInt32(5852) Then
                     FilePath = FolderDialog.SelectedPath
                 End If
+                FolderDialog.Dispose()
             End If
 
             If Len(FilePath) > EmbeddedData.ReadInt32(5856) Then

@@ -115,6 +115,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub AboutButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frm As New frmAbout
         Dim result As DialogResult = frm.ShowDialog()
+        frm.Dispose()
         frm = Nothing
     End Sub
 
