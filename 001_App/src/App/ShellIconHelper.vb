@@ -18,7 +18,7 @@ Friend NotInheritable Class ShellIconHelper
                                           nIcons As UInteger) As UInteger
     End Function
     <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="DestroyIcon", SetLastError:=True)>
-    Private Shared Function DestroyIcon(hIcon As IntPtr) As Integer
+    Friend Shared Function DestroyIcon(hIcon As IntPtr) As Integer
     End Function
     <System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="ExtractIcon", CharSet:=System.Runtime.InteropServices.CharSet.Auto)>
     Private Shared Function ExtractIcon(hInst As Integer,

@@ -5,7 +5,6 @@ Namespace App
 
         'Structure and API function needed to get the System Icon of a particular file
         Private Declare Ansi Function SHGetFileInfo Lib "shell32.dll" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As ShellFileInfo, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
-        Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Integer
 
         ''' <summary>
         ''' Sequential layout keeps the fields in the native SHFILEINFO order. The 260 and 80 sizes
@@ -54,7 +53,7 @@ Namespace App
                 'hIcon will contain the handle to the icon stored in the SHFILEINFO structure.
                 'Icon.FromHandle does not own it, so the clone is returned and the handle destroyed.
                 Dim icon As System.Drawing.Icon = DirectCast(System.Drawing.Icon.FromHandle(fileInfo.hIcon).Clone(), System.Drawing.Icon)
-                DestroyIcon(fileInfo.hIcon)
+                ShellIconHelper.DestroyIcon(fileInfo.hIcon)
                 Return icon
             Catch ex As Exception
                 Return Nothing
