@@ -49,8 +49,8 @@ Namespace App
 			result(EmbeddedData.ReadInt32(17688)) = CByte(EmbeddedData.ReadInt32(17692))
 			' The header stores the size of _fourth, converted to Short, even though it sits ahead
 			' of every field.
-			Dim sizeBytes() As Byte = SingletonHolder139.Invoke(CShort(Me._fourth.Size))
-			ArrayCopier.Copy(sizeBytes, result, EmbeddedData.ReadInt32(17696))
+			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._fourth.Size))
+			sizeBytes.CopyTo(result, EmbeddedData.ReadInt32(17696))
 			Dim position As Integer = EmbeddedData.ReadInt32(17700)
 			position = ByteStream.WriteField(partOneBytes, result, position)
 			position = ByteStream.WriteField(partTwoBytes, result, position)
@@ -72,8 +72,8 @@ Namespace App
 			Dim partTwoBytes() As Byte = Me.PartTwo.GetBytes()
 			Dim result(partOneBytes.Length + partTwoBytes.Length + EmbeddedData.ReadInt32(17704) - 1) As Byte
 			result(EmbeddedData.ReadInt32(17708)) = CByte(EmbeddedData.ReadInt32(17712))
-			Dim sizeBytes() As Byte = SingletonHolder139.Invoke(CShort(Me._fourth.Size))
-			ArrayCopier.Copy(sizeBytes, result, EmbeddedData.ReadInt32(17716))
+			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._fourth.Size))
+			sizeBytes.CopyTo(result, EmbeddedData.ReadInt32(17716))
 			Dim position As Integer = EmbeddedData.ReadInt32(17720)
 			position = ByteStream.WriteField(partOneBytes, result, position)
 			position = ByteStream.WriteField(partTwoBytes, result, position)
@@ -118,7 +118,7 @@ Namespace App
 			For index As Integer = EmbeddedData.ReadInt32(17808) To data.Length - 1 Step EmbeddedData.ReadInt32(17816)
 				If data(index) <> 0 Then
 					Dim trimmed(data.Length - index - 1) As Byte
-					SingletonHolder007.Invoke(data, index, trimmed, EmbeddedData.ReadInt32(17812), trimmed.Length)
+					Array.Copy(data, index, trimmed, EmbeddedData.ReadInt32(17812), trimmed.Length)
 					Return trimmed
 				End If
 			Next
@@ -127,57 +127,57 @@ Namespace App
 		End Function
 
 		Friend Shared Function ReadRecord(ByVal data As Byte(), ByVal offset As Integer) As BlobSet
-			If data Is Nothing Then Throw ArgumentNullFactory.Invoke(StringTable.ReadString(29821))
+			If data Is Nothing Then Throw New ArgumentNullException(StringTable.ReadString(29821))
 			' Null data and an offset past the end throw before the Try, so they reach callers
 			' unwrapped. A negative offset is not checked here and fails inside the Try.
-			If offset >= data.Length Then Throw SingletonHolder123.Invoke(StringTable.ReadString(29830))
+			If offset >= data.Length Then Throw New ArgumentOutOfRangeException(StringTable.ReadString(29830))
 			Try
 				' A header mismatch is thrown inside the Try and is wrapped like any other
 				' failure. If the unsigned value does not fit in Integer, CInt throws
 				' OverflowException, which is wrapped too.
-				If data(offset) <> EmbeddedData.ReadInt32(17820) OrElse data(offset + EmbeddedData.ReadInt32(17824)) <> EmbeddedData.ReadInt32(17828) OrElse data(offset + EmbeddedData.ReadInt32(17832)) <> 0 OrElse data(offset + EmbeddedData.ReadInt32(17836)) <> 0 OrElse CInt(ReadUInt(data, offset + EmbeddedData.ReadInt32(17840))) <> EmbeddedData.ReadInt32(17844) Then Throw SingletonHolder059.Invoke(StringTable.ReadString(29867))
+				If data(offset) <> EmbeddedData.ReadInt32(17820) OrElse data(offset + EmbeddedData.ReadInt32(17824)) <> EmbeddedData.ReadInt32(17828) OrElse data(offset + EmbeddedData.ReadInt32(17832)) <> 0 OrElse data(offset + EmbeddedData.ReadInt32(17836)) <> 0 OrElse CInt(ReadUInt(data, offset + EmbeddedData.ReadInt32(17840))) <> EmbeddedData.ReadInt32(17844) Then Throw New ArgumentException(StringTable.ReadString(29867))
 				Dim bitLength As Integer = ReadInt(data, offset + EmbeddedData.ReadInt32(17848))
 				Dim fixedPart(EmbeddedData.ReadInt32(17852) - 1) As Byte
 				' This field has a fixed size at a fixed offset and does not depend on bitLength.
-				SingletonHolder007.Invoke(data, offset + EmbeddedData.ReadInt32(17856), fixedPart, EmbeddedData.ReadInt32(17860), EmbeddedData.ReadInt32(17864))
-				StateHolder097.Invoke(fixedPart)
+				Array.Copy(data, offset + EmbeddedData.ReadInt32(17856), fixedPart, EmbeddedData.ReadInt32(17860), EmbeddedData.ReadInt32(17864))
+				Array.Reverse(fixedPart)
 				Dim position As Integer = offset + EmbeddedData.ReadInt32(17868)
 				' All later field sizes come from bitLength. The five half fields are each
 				' fullLength shifted right once more.
 				Dim fullLength As Integer = bitLength >> EmbeddedData.ReadInt32(17872)
 				Dim fullPart(fullLength - 1) As Byte
-				SingletonHolder007.Invoke(data, position, fullPart, EmbeddedData.ReadInt32(17876), fullLength)
-				' Each field is passed to StateHolder097 right after it is copied and before it is
+				Array.Copy(data, position, fullPart, EmbeddedData.ReadInt32(17876), fullLength)
+				' Each field is passed to Array.Reverse right after it is copied and before it is
 				' stored.
-				StateHolder097.Invoke(fullPart)
+				Array.Reverse(fullPart)
 				position += fullLength
 				Dim halfLength As Integer = fullLength >> EmbeddedData.ReadInt32(17880)
 				Dim halfOne(halfLength - 1) As Byte
-				SingletonHolder007.Invoke(data, position, halfOne, EmbeddedData.ReadInt32(17884), halfLength)
-				StateHolder097.Invoke(halfOne)
+				Array.Copy(data, position, halfOne, EmbeddedData.ReadInt32(17884), halfLength)
+				Array.Reverse(halfOne)
 				position += halfLength
 				Dim halfTwo(halfLength - 1) As Byte
-				SingletonHolder007.Invoke(data, position, halfTwo, EmbeddedData.ReadInt32(17888), halfLength)
-				StateHolder097.Invoke(halfTwo)
+				Array.Copy(data, position, halfTwo, EmbeddedData.ReadInt32(17888), halfLength)
+				Array.Reverse(halfTwo)
 				position += halfLength
 				Dim halfThree(halfLength - 1) As Byte
-				SingletonHolder007.Invoke(data, position, halfThree, EmbeddedData.ReadInt32(17892), halfLength)
-				StateHolder097.Invoke(halfThree)
+				Array.Copy(data, position, halfThree, EmbeddedData.ReadInt32(17892), halfLength)
+				Array.Reverse(halfThree)
 				position += halfLength
 				Dim halfFour(halfLength - 1) As Byte
-				SingletonHolder007.Invoke(data, position, halfFour, EmbeddedData.ReadInt32(17896), halfLength)
-				StateHolder097.Invoke(halfFour)
+				Array.Copy(data, position, halfFour, EmbeddedData.ReadInt32(17896), halfLength)
+				Array.Reverse(halfFour)
 				position += halfLength
 				Dim halfFive(halfLength - 1) As Byte
-				SingletonHolder007.Invoke(data, position, halfFive, EmbeddedData.ReadInt32(17900), halfLength)
-				StateHolder097.Invoke(halfFive)
+				Array.Copy(data, position, halfFive, EmbeddedData.ReadInt32(17900), halfLength)
+				Array.Reverse(halfFive)
 				position += halfLength
 				' When the bound check fails, lastPart stays a zero-filled array of fullLength
 				' instead of raising an error.
 				Dim lastPart(fullLength - 1) As Byte
 				If position + fullLength <= data.Length Then
-					SingletonHolder007.Invoke(data, position, lastPart, EmbeddedData.ReadInt32(17904), fullLength)
-					StateHolder097.Invoke(lastPart)
+					Array.Copy(data, position, lastPart, EmbeddedData.ReadInt32(17904), fullLength)
+					Array.Reverse(lastPart)
 				End If
 
 				' Construction order differs from read order: fullPart becomes partOne, fixedPart
@@ -194,7 +194,7 @@ Namespace App
 			Catch ex As Exception
 				' Any failure, including short buffers and negative lengths from bitLength, is
 				' rethrown with the original as the inner exception.
-				Throw Service79.Invoke(StringTable.ReadString(29906), ex)
+				Throw New ArgumentException(StringTable.ReadString(29906), ex)
 			End Try
 		End Function
 

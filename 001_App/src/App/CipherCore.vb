@@ -34,7 +34,7 @@ Friend NotInheritable Class CipherCore
         Dim block As Byte()
         If offset <> 0 OrElse length <> input.Length Then
             block = New Byte(length - 1) {}
-            InstanceHolder059.Create(input, offset, block, EmbeddedData.ReadInt32(18012), length)
+            Array.Copy(input, offset, block, EmbeddedData.ReadInt32(18012), length)
         Else
             block = input
         End If
@@ -51,7 +51,7 @@ Friend NotInheritable Class CipherCore
             Dim size As Integer = GetInputBlockSize()
             If bytes.Length < size Then
                 Dim padded As Byte() = New Byte(size - 1) {}
-                ArrayCopier.Invoke(bytes, padded, padded.Length - bytes.Length)
+                bytes.CopyTo(padded, padded.Length - bytes.Length)
                 bytes = padded
             End If
         End If

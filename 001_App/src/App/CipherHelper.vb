@@ -37,14 +37,14 @@ Friend NotInheritable Class CipherHelper
     ''' </summary>
     Friend Function ProcessChunk(ByVal input As Byte(), ByVal offset As Integer, ByVal length As Integer) As Byte()
         If _core Is Nothing Then
-            Throw SingletonHolder082.Create(StringTable.ReadString(29940))
+            Throw New InvalidOperationException(StringTable.ReadString(29940))
         End If
         Return _core.ExtractBytes(_core.MixBlocks(_core.PrepareBlock(input, offset, length)))
     End Function
 
     Friend Shared Function CreateTransform(ByVal size As Integer) As ValidatedPair
         Dim search As New SegmentSearch()
-        search.SetSegment(New SegmentInfo(StateHolder120.Create(), size))
+        search.SetSegment(New SegmentInfo(New Org.BouncyCastle.Security.SecureRandom(), size))
         Dim pair As ValidatedPair = search.FindBestPair()
         Return pair
     End Function
@@ -63,16 +63,16 @@ Friend NotInheritable Class CipherHelper
         ' The step must be positive, or the loop below never ends. Empty data skips the loop, so
         ' no chunk is processed.
         Dim blockSize As Integer = helper.GetOutputBlockSize()
-        Dim chunks As ArrayList = InstanceHolder144.Create()
+        Dim chunks As New ArrayList()
         Dim offset As Integer = EmbeddedData.ReadInt32(17952)
         While offset < data.Length
-            Dim length As Integer = ChunkLength.Create(blockSize, data.Length - offset)
-            StateHolder016.Invoke(chunks, helper.ProcessChunk(data, offset, length))
+            Dim length As Integer = Math.Min(blockSize, data.Length - offset)
+            chunks.AddRange(helper.ProcessChunk(data, offset, length))
             ' The offset advances by the output block size, not by the length of the chunk just
             ' taken.
             offset += blockSize
         End While
-        Return DirectCast(InstanceHolder099.Invoke(chunks, Service102.Create(GetType(Byte).TypeHandle)), Byte())
+        Return DirectCast(chunks.ToArray(GetType(Byte)), Byte())
     End Function
 
     Friend Shared Function DecryptBytes(ByVal data As Byte(), ByVal key As Byte()) As Byte()
@@ -85,14 +85,14 @@ Friend NotInheritable Class CipherHelper
         End If
         helper.Initialize(EmbeddedData.ReadInt32(17960) <> 0, transform)
         Dim blockSize As Integer = helper.GetOutputBlockSize()
-        Dim chunks As ArrayList = InstanceHolder144.Create()
+        Dim chunks As New ArrayList()
         Dim offset As Integer = EmbeddedData.ReadInt32(17964)
         While offset < data.Length
-            Dim length As Integer = ChunkLength.Create(blockSize, data.Length - offset)
-            StateHolder016.Invoke(chunks, helper.ProcessChunk(data, offset, length))
+            Dim length As Integer = Math.Min(blockSize, data.Length - offset)
+            chunks.AddRange(helper.ProcessChunk(data, offset, length))
             offset += blockSize
         End While
-        Return DirectCast(InstanceHolder099.Invoke(chunks, Service102.Create(GetType(Byte).TypeHandle)), Byte())
+        Return DirectCast(chunks.ToArray(GetType(Byte)), Byte())
     End Function
 
 End Class
