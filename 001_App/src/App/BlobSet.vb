@@ -1,27 +1,27 @@
 Namespace App
 	''' <summary>
-	''' Holds eight CipherBlock fields: PartOne and PartTwo go to the ByteStream base, the other six
+	''' Holds eight BigInteger fields: PartOne and PartTwo go to the ByteStream base, the other six
 	''' are kept here.
 	''' </summary>
 	Friend NotInheritable Class BlobSet
 		Inherits ByteStream
 
-		Private ReadOnly _second As CipherBlock
-		Private ReadOnly _third As CipherBlock
-		Private ReadOnly _fourth As CipherBlock
-		Private ReadOnly _fifth As CipherBlock
-		Private ReadOnly _sixth As CipherBlock
-		Private ReadOnly _seventh As CipherBlock
+		Private ReadOnly _second As BigInteger
+		Private ReadOnly _third As BigInteger
+		Private ReadOnly _fourth As BigInteger
+		Private ReadOnly _fifth As BigInteger
+		Private ReadOnly _sixth As BigInteger
+		Private ReadOnly _seventh As BigInteger
 
 		Friend Sub New(
-			ByVal partOne As CipherBlock,
-			ByVal second As CipherBlock,
-			ByVal partTwo As CipherBlock,
-			ByVal third As CipherBlock,
-			ByVal fourth As CipherBlock,
-			ByVal fifth As CipherBlock,
-			ByVal sixth As CipherBlock,
-			ByVal seventh As CipherBlock)
+			ByVal partOne As BigInteger,
+			ByVal second As BigInteger,
+			ByVal partTwo As BigInteger,
+			ByVal third As BigInteger,
+			ByVal fourth As BigInteger,
+			ByVal fifth As BigInteger,
+			ByVal sixth As BigInteger,
+			ByVal seventh As BigInteger)
 
 			' The base receives a flag read from EmbeddedData, true when nonzero, plus the two
 			' parts it stores itself.
@@ -35,21 +35,21 @@ Namespace App
 		End Sub
 
 		Friend Function Serialize() As Byte()
-			Dim partOneBytes() As Byte = Me.PartOne.GetBytes()
-			Dim partTwoBytes() As Byte = Me.PartTwo.GetBytes()
-			Dim secondBytes() As Byte = Me._second.GetBytes()
-			Dim thirdBytes() As Byte = Me._third.GetBytes()
-			Dim fourthBytes() As Byte = Me._fourth.GetBytes()
-			Dim fifthBytes() As Byte = Me._fifth.GetBytes()
-			Dim sixthBytes() As Byte = Me._sixth.GetBytes()
-			Dim seventhBytes() As Byte = Me._seventh.GetBytes()
+			Dim partOneBytes() As Byte = Me.PartOne.ToByteArrayUnsigned()
+			Dim partTwoBytes() As Byte = Me.PartTwo.ToByteArrayUnsigned()
+			Dim secondBytes() As Byte = Me._second.ToByteArrayUnsigned()
+			Dim thirdBytes() As Byte = Me._third.ToByteArrayUnsigned()
+			Dim fourthBytes() As Byte = Me._fourth.ToByteArrayUnsigned()
+			Dim fifthBytes() As Byte = Me._fifth.ToByteArrayUnsigned()
+			Dim sixthBytes() As Byte = Me._sixth.ToByteArrayUnsigned()
+			Dim seventhBytes() As Byte = Me._seventh.ToByteArrayUnsigned()
 			' The buffer is sized as a fixed header length plus the sum of all eight field byte
 			' lengths.
 			Dim result(EmbeddedData.ReadInt32(17684) + partOneBytes.Length + partTwoBytes.Length + secondBytes.Length + thirdBytes.Length + fourthBytes.Length + fifthBytes.Length + sixthBytes.Length + seventhBytes.Length - 1) As Byte
 			result(EmbeddedData.ReadInt32(17688)) = CByte(EmbeddedData.ReadInt32(17692))
 			' The header stores the size of _fourth, converted to Short, even though it sits ahead
 			' of every field.
-			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._fourth.Size))
+			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._fourth.GetLengthofByteArrayUnsigned()))
 			sizeBytes.CopyTo(result, EmbeddedData.ReadInt32(17696))
 			Dim position As Integer = EmbeddedData.ReadInt32(17700)
 			position = ByteStream.WriteField(partOneBytes, result, position)
@@ -68,11 +68,11 @@ Namespace App
 		''' shorter than a full record.
 		''' </summary>
 		Friend Function SerializeHeader() As Byte()
-			Dim partOneBytes() As Byte = Me.PartOne.GetBytes()
-			Dim partTwoBytes() As Byte = Me.PartTwo.GetBytes()
+			Dim partOneBytes() As Byte = Me.PartOne.ToByteArrayUnsigned()
+			Dim partTwoBytes() As Byte = Me.PartTwo.ToByteArrayUnsigned()
 			Dim result(partOneBytes.Length + partTwoBytes.Length + EmbeddedData.ReadInt32(17704) - 1) As Byte
 			result(EmbeddedData.ReadInt32(17708)) = CByte(EmbeddedData.ReadInt32(17712))
-			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._fourth.Size))
+			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._fourth.GetLengthofByteArrayUnsigned()))
 			sizeBytes.CopyTo(result, EmbeddedData.ReadInt32(17716))
 			Dim position As Integer = EmbeddedData.ReadInt32(17720)
 			position = ByteStream.WriteField(partOneBytes, result, position)
@@ -93,14 +93,14 @@ Namespace App
 			Dim sixthBytes() As Byte = ByteStream.ReadField(data, position)
 			Dim seventhBytes() As Byte = ByteStream.ReadField(data, position)
 			Return New BlobSet(
-				New CipherBlock(EmbeddedData.ReadInt32(17728), partOneBytes),
-				New CipherBlock(EmbeddedData.ReadInt32(17732), secondBytes),
-				New CipherBlock(EmbeddedData.ReadInt32(17736), partTwoBytes),
-				New CipherBlock(EmbeddedData.ReadInt32(17740), thirdBytes),
-				New CipherBlock(EmbeddedData.ReadInt32(17744), fourthBytes),
-				New CipherBlock(EmbeddedData.ReadInt32(17748), fifthBytes),
-				New CipherBlock(EmbeddedData.ReadInt32(17752), sixthBytes),
-				New CipherBlock(EmbeddedData.ReadInt32(17756), seventhBytes))
+				New BigInteger(EmbeddedData.ReadInt32(17728), partOneBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17732), secondBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17736), partTwoBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17740), thirdBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17744), fourthBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17748), fifthBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17752), sixthBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17756), seventhBytes))
 		End Function
 
 		Private Shared Function ReadInt(ByVal data As Byte(), ByVal offset As Integer) As Integer
@@ -183,14 +183,14 @@ Namespace App
 				' Construction order differs from read order: fullPart becomes partOne, fixedPart
 				' second, lastPart partTwo.
 				Return New BlobSet(
-					New CipherBlock(EmbeddedData.ReadInt32(17908), fullPart),
-					New CipherBlock(EmbeddedData.ReadInt32(17912), fixedPart),
-					New CipherBlock(EmbeddedData.ReadInt32(17916), lastPart),
-					New CipherBlock(EmbeddedData.ReadInt32(17920), halfOne),
-					New CipherBlock(EmbeddedData.ReadInt32(17924), halfTwo),
-					New CipherBlock(EmbeddedData.ReadInt32(17928), halfThree),
-					New CipherBlock(EmbeddedData.ReadInt32(17932), halfFour),
-					New CipherBlock(EmbeddedData.ReadInt32(17936), halfFive))
+					New BigInteger(EmbeddedData.ReadInt32(17908), fullPart),
+					New BigInteger(EmbeddedData.ReadInt32(17912), fixedPart),
+					New BigInteger(EmbeddedData.ReadInt32(17916), lastPart),
+					New BigInteger(EmbeddedData.ReadInt32(17920), halfOne),
+					New BigInteger(EmbeddedData.ReadInt32(17924), halfTwo),
+					New BigInteger(EmbeddedData.ReadInt32(17928), halfThree),
+					New BigInteger(EmbeddedData.ReadInt32(17932), halfFour),
+					New BigInteger(EmbeddedData.ReadInt32(17936), halfFive))
 			Catch ex As Exception
 				' Any failure, including short buffers and negative lengths from bitLength, is
 				' rethrown with the original as the inner exception.
@@ -198,37 +198,37 @@ Namespace App
 			End Try
 		End Function
 
-		Friend ReadOnly Property Second() As CipherBlock
+		Friend ReadOnly Property Second() As BigInteger
 			Get
 				Return Me._second
 			End Get
 		End Property
 
-		Friend ReadOnly Property Third() As CipherBlock
+		Friend ReadOnly Property Third() As BigInteger
 			Get
 				Return Me._third
 			End Get
 		End Property
 
-		Friend ReadOnly Property Fourth() As CipherBlock
+		Friend ReadOnly Property Fourth() As BigInteger
 			Get
 				Return Me._fourth
 			End Get
 		End Property
 
-		Friend ReadOnly Property Fifth() As CipherBlock
+		Friend ReadOnly Property Fifth() As BigInteger
 			Get
 				Return Me._fifth
 			End Get
 		End Property
 
-		Friend ReadOnly Property Sixth() As CipherBlock
+		Friend ReadOnly Property Sixth() As BigInteger
 			Get
 				Return Me._sixth
 			End Get
 		End Property
 
-		Friend ReadOnly Property Seventh() As CipherBlock
+		Friend ReadOnly Property Seventh() As BigInteger
 			Get
 				Return Me._seventh
 			End Get

@@ -1,40 +1,40 @@
 Namespace App
 ''' <summary>
-''' A key of two CipherBlock parts, the modulus and the exponent. BlobSet adds the parts of the
+''' A key of two BigInteger parts, the modulus and the exponent. BlobSet adds the parts of the
 ''' split form. Key bytes hold each part as a field: its byte count as a little-endian Int32,
 ''' then the bytes themselves.
 ''' </summary>
 Friend Class ByteStream
     Inherits FlagWrapper
 
-    Private ReadOnly _modulus As CipherBlock
-    Private ReadOnly _exponent As CipherBlock
+    Private ReadOnly _modulus As BigInteger
+    Private ReadOnly _exponent As BigInteger
 
-    Friend Sub New(ByVal isSet As Boolean, ByVal modulus As CipherBlock, ByVal exponent As CipherBlock)
+    Friend Sub New(ByVal isSet As Boolean, ByVal modulus As BigInteger, ByVal exponent As BigInteger)
         MyBase.New(isSet)
         Me._modulus = modulus
         Me._exponent = exponent
     End Sub
 
-    Friend ReadOnly Property Modulus As CipherBlock
+    Friend ReadOnly Property Modulus As BigInteger
         Get
             Return Me._modulus
         End Get
     End Property
 
-    Friend ReadOnly Property Exponent As CipherBlock
+    Friend ReadOnly Property Exponent As BigInteger
         Get
             Return Me._exponent
         End Get
     End Property
 
-    Friend ReadOnly Property PartOne As CipherBlock
+    Friend ReadOnly Property PartOne As BigInteger
         Get
             Return Me.Modulus
         End Get
     End Property
 
-    Friend ReadOnly Property PartTwo As CipherBlock
+    Friend ReadOnly Property PartTwo As BigInteger
         Get
             Return Me.Exponent
         End Get
@@ -47,7 +47,7 @@ Friend Class ByteStream
         Dim position As Integer = EmbeddedData.ReadInt32(17720)
         Dim modulusBytes() As Byte = ReadField(data, position)
         Dim exponentBytes() As Byte = ReadField(data, position)
-        Return New ByteStream(EmbeddedData.ReadInt32(17640) <> 0, New CipherBlock(1, modulusBytes), New CipherBlock(1, exponentBytes))
+        Return New ByteStream(EmbeddedData.ReadInt32(17640) <> 0, New BigInteger(1, modulusBytes), New BigInteger(1, exponentBytes))
     End Function
 
     ''' <summary>
@@ -129,20 +129,20 @@ End Class
 Friend NotInheritable Class SegmentInfo
     Inherits SegmentSource
 
-    Private ReadOnly _second As CipherBlock
+    Private ReadOnly _second As BigInteger
     Private ReadOnly _limit As Integer
 
     Friend Sub New(ByVal source As Org.BouncyCastle.Security.SecureRandom, ByVal size As Integer)
         MyBase.New(source, size)
     End Sub
 
-    Friend Sub New(ByVal second As CipherBlock, ByVal source As Org.BouncyCastle.Security.SecureRandom, ByVal size As Integer, ByVal limit As Integer)
+    Friend Sub New(ByVal second As BigInteger, ByVal source As Org.BouncyCastle.Security.SecureRandom, ByVal size As Integer, ByVal limit As Integer)
         MyBase.New(source, size)
         Me._second = second
         Me._limit = limit
     End Sub
 
-    Friend ReadOnly Property Second As CipherBlock
+    Friend ReadOnly Property Second As BigInteger
         Get
             Return Me._second
         End Get

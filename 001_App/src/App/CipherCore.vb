@@ -30,7 +30,7 @@ Friend NotInheritable Class CipherCore
     ''' The caller's array is used directly when the range covers all of it. Otherwise the range is
     ''' copied out first.
     ''' </summary>
-    Friend Function PrepareBlock(ByVal input As Byte(), ByVal offset As Integer, ByVal length As Integer) As CipherBlock
+    Friend Function PrepareBlock(ByVal input As Byte(), ByVal offset As Integer, ByVal length As Integer) As BigInteger
         Dim block As Byte()
         If offset <> 0 OrElse length <> input.Length Then
             block = New Byte(length - 1) {}
@@ -38,12 +38,12 @@ Friend NotInheritable Class CipherCore
         Else
             block = input
         End If
-        Dim result As New CipherBlock(EmbeddedData.ReadInt32(18016), block)
+        Dim result As New BigInteger(EmbeddedData.ReadInt32(18016), block)
         Return result
     End Function
 
-    Friend Function ExtractBytes(ByVal block As CipherBlock) As Byte()
-        Dim bytes As Byte() = block.GetBytes()
+    Friend Function ExtractBytes(ByVal block As BigInteger) As Byte()
+        Dim bytes As Byte() = block.ToByteArrayUnsigned()
         ' Only encryption output is widened. A chunk shorter than GetInputBlockSize becomes an
         ' array of exactly that size, so encrypted chunks share one length, while decrypted chunks
         ' keep their own length.
@@ -58,23 +58,23 @@ Friend NotInheritable Class CipherCore
         Return bytes
     End Function
 
-    Friend Function MixBlocks(ByVal input As CipherBlock) As CipherBlock
+    Friend Function MixBlocks(ByVal input As BigInteger) As BigInteger
         ' With the split key, the power is taken modulo third and fourth separately, then joined
         ' by the Chinese remainder rule ((first - second) * seventh mod third) * fourth + second.
         ' For example, third 5, fourth 3, first 2, second 1, seventh 2 give 2 * 3 + 1 = 7.
         If TypeOf _key Is BlobSet Then
             Dim blobs As BlobSet = DirectCast(_key, BlobSet)
-            Dim third As CipherBlock = blobs.Third
-            Dim fourth As CipherBlock = blobs.Fourth
-            Dim fifth As CipherBlock = blobs.Fifth
-            Dim sixth As CipherBlock = blobs.Sixth
-            Dim seventh As CipherBlock = blobs.Seventh
-            Dim first As CipherBlock = input.Remainder(third).ModPow(fifth, third)
-            Dim second As CipherBlock = input.Remainder(fourth).ModPow(sixth, fourth)
-            Dim mixed As CipherBlock = first.Subtract(second)
+            Dim third As BigInteger = blobs.Third
+            Dim fourth As BigInteger = blobs.Fourth
+            Dim fifth As BigInteger = blobs.Fifth
+            Dim sixth As BigInteger = blobs.Sixth
+            Dim seventh As BigInteger = blobs.Seventh
+            Dim first As BigInteger = input.Remainder(third).ModPow(fifth, third)
+            Dim second As BigInteger = input.Remainder(fourth).ModPow(sixth, fourth)
+            Dim mixed As BigInteger = first.Subtract(second)
             mixed = mixed.Multiply(seventh)
-            mixed = mixed.Modulo(third)
-            Dim result As CipherBlock = mixed.Multiply(fourth)
+            mixed = mixed.Mod(third)
+            Dim result As BigInteger = mixed.Multiply(fourth)
             result = result.Add(second)
             Return result
         End If

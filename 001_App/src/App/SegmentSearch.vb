@@ -1,6 +1,6 @@
 Namespace App
 ''' <summary>
-''' Finds two CipherBlock candidates drawn from the segment source and packs them, with values
+''' Finds two BigInteger candidates drawn from the segment source and packs them, with values
 ''' derived from them, into a ValidatedPair.
 ''' </summary>
 Friend NotInheritable Class SegmentSearch
@@ -11,7 +11,7 @@ Friend NotInheritable Class SegmentSearch
     ''' Created once per type and shared by every instance, so all wrapped segments use the same
     ''' seed.
     ''' </summary>
-    Private Shared ReadOnly _seed As CipherBlock = CipherBlock.FromValue(EmbeddedData.ReadInt32(17644))
+    Private Shared ReadOnly _seed As BigInteger = BigInteger.ValueOf(EmbeddedData.ReadInt32(17644))
 #End Region
 
 #Region "Publics"
@@ -40,30 +40,30 @@ Friend NotInheritable Class SegmentSearch
     ''' NullReferenceException.
     ''' </summary>
     Friend Function FindBestPair() As ValidatedPair
-        Dim lSplitLine As CipherBlock
-        Dim lTopLeft As CipherBlock
-        Dim lBotRight As CipherBlock
-        Dim lSplitRegion As CipherBlock
-        Dim lOffset As CipherBlock
-        Dim lOrigin As CipherBlock
+        Dim lSplitLine As BigInteger
+        Dim lTopLeft As BigInteger
+        Dim lBotRight As BigInteger
+        Dim lSplitRegion As BigInteger
+        Dim lOffset As BigInteger
+        Dim lOrigin As BigInteger
         Dim tmpX As Integer = (Me._segment.Size + EmbeddedData.ReadInt32(17620)) \ EmbeddedData.ReadInt32(17624)
         ' tmpX + tmpY always equals Size, e.g. Size 100 with tmpX 48 gives tmpY 52, which is what
-        ' the Length check in the second loop relies on.
+        ' the BitLength check in the second loop relies on.
         Dim tmpY As Integer = Me._segment.Size - tmpX
 
-        Dim lSnapColumn As CipherBlock
-        Dim lCurrentPosition As CipherBlock
+        Dim lSnapColumn As BigInteger
+        Dim lCurrentPosition As BigInteger
 
-        Dim lDistControl As CipherBlock
+        Dim lDistControl As BigInteger
 
         lOrigin = Me._segment.Second
         ' There is no retry limit: the loop only ends when a freshly built candidate passes all
         ' three checks.
         Do
-            lCurrentPosition = New CipherBlock(tmpX, EmbeddedData.ReadInt32(17628), Me._segment.Source)
-            If Not Object.Equals(lCurrentPosition.Mix(lOrigin), CipherBlock.Unit) Then
-                If lCurrentPosition.IsWithin(Me._segment.Limit) Then
-                    If Object.Equals(lOrigin.Apply(lCurrentPosition.Shift(CipherBlock.Unit)), CipherBlock.Unit) Then
+            lCurrentPosition = New BigInteger(tmpX, EmbeddedData.ReadInt32(17628), Me._segment.Source)
+            If Not Object.Equals(lCurrentPosition.Mod(lOrigin), BigInteger.One) Then
+                If lCurrentPosition.IsProbablePrime(Me._segment.Limit) Then
+                    If Object.Equals(lOrigin.Gcd(lCurrentPosition.Subtract(BigInteger.One)), BigInteger.One) Then
                         Exit Do
                     End If
                 End If
@@ -73,17 +73,17 @@ Friend NotInheritable Class SegmentSearch
         ' the first candidate is replaced by the merge and the search goes on, so lCurrentPosition
         ' can change here.
         Do
-            lDistControl = New CipherBlock(tmpY, EmbeddedData.ReadInt32(17632), Me._segment.Source)
+            lDistControl = New BigInteger(tmpY, EmbeddedData.ReadInt32(17632), Me._segment.Source)
             If Not Object.Equals(lDistControl, lCurrentPosition) Then
-                If Not Object.Equals(lDistControl.Mix(lOrigin), CipherBlock.Unit) Then
-                    If lDistControl.IsWithin(Me._segment.Limit) Then
-                        If Object.Equals(lOrigin.Apply(lDistControl.Shift(CipherBlock.Unit)), CipherBlock.Unit) Then
+                If Not Object.Equals(lDistControl.Mod(lOrigin), BigInteger.One) Then
+                    If lDistControl.IsProbablePrime(Me._segment.Limit) Then
+                        If Object.Equals(lOrigin.Gcd(lDistControl.Subtract(BigInteger.One)), BigInteger.One) Then
                             ' lOffset is only assigned on this path, and the loop only exits after
                             ' it, so it is always set below.
-                            lOffset = lCurrentPosition.Combine(lDistControl)
-                            If lOffset.Length = Me._segment.Size Then
+                            lOffset = lCurrentPosition.Multiply(lDistControl)
+                            If lOffset.BitLength = Me._segment.Size Then
                                 Exit Do
-                            Else : lCurrentPosition = lCurrentPosition.Merge(lDistControl)
+                            Else : lCurrentPosition = lCurrentPosition.Max(lDistControl)
                             End If
                         End If
                     End If
@@ -98,13 +98,13 @@ Friend NotInheritable Class SegmentSearch
             lCurrentPosition = lDistControl
             lDistControl = lSnapColumn
         End If
-        lTopLeft = lCurrentPosition.Shift(CipherBlock.Unit)
-        lBotRight = lDistControl.Shift(CipherBlock.Unit)
-        lSplitLine = lTopLeft.Combine(lBotRight)
-        lSplitRegion = lOrigin.Split(lSplitLine)
-        Dim lTopRight As CipherBlock = lSplitRegion.Project(lTopLeft)
-        Dim lBotLeft As CipherBlock = lSplitRegion.Project(lBotRight)
-        Dim lSpan As CipherBlock = lDistControl.Split(lCurrentPosition)
+        lTopLeft = lCurrentPosition.Subtract(BigInteger.One)
+        lBotRight = lDistControl.Subtract(BigInteger.One)
+        lSplitLine = lTopLeft.Multiply(lBotRight)
+        lSplitRegion = lOrigin.ModInverse(lSplitLine)
+        Dim lTopRight As BigInteger = lSplitRegion.Remainder(lTopLeft)
+        Dim lBotLeft As BigInteger = lSplitRegion.Remainder(lBotRight)
+        Dim lSpan As BigInteger = lDistControl.ModInverse(lCurrentPosition)
 
         Return New ValidatedPair(New ByteStream(EmbeddedData.ReadInt32(17640) <> 0, lOffset, lOrigin),
                                     New BlobSet(lOffset, lOrigin, lSplitRegion, lCurrentPosition, lDistControl, lTopRight, lBotLeft, lSpan))
