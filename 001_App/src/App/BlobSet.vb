@@ -1,106 +1,106 @@
 Namespace App
 	''' <summary>
-	''' Holds eight BigInteger fields: PartOne and PartTwo go to the ByteStream base, the other six
-	''' are kept here.
+	''' Holds eight BigInteger fields: the modulus and the private exponent go to the ByteStream base,
+	''' the other six are kept here.
 	''' </summary>
 	Friend NotInheritable Class BlobSet
 		Inherits ByteStream
 
-		Private ReadOnly _second As BigInteger
-		Private ReadOnly _third As BigInteger
-		Private ReadOnly _fourth As BigInteger
-		Private ReadOnly _fifth As BigInteger
-		Private ReadOnly _sixth As BigInteger
-		Private ReadOnly _seventh As BigInteger
+		Private ReadOnly _publicExponent As BigInteger
+		Private ReadOnly _p As BigInteger
+		Private ReadOnly _q As BigInteger
+		Private ReadOnly _dP As BigInteger
+		Private ReadOnly _dQ As BigInteger
+		Private ReadOnly _qInv As BigInteger
 
 		Friend Sub New(
-			ByVal partOne As BigInteger,
-			ByVal second As BigInteger,
-			ByVal partTwo As BigInteger,
-			ByVal third As BigInteger,
-			ByVal fourth As BigInteger,
-			ByVal fifth As BigInteger,
-			ByVal sixth As BigInteger,
-			ByVal seventh As BigInteger)
+			ByVal modulus As BigInteger,
+			ByVal publicExponent As BigInteger,
+			ByVal privateExponent As BigInteger,
+			ByVal p As BigInteger,
+			ByVal q As BigInteger,
+			ByVal dP As BigInteger,
+			ByVal dQ As BigInteger,
+			ByVal qInv As BigInteger)
 
 			' The base receives a flag read from EmbeddedData, true when nonzero, plus the two
 			' parts it stores itself.
-			MyBase.New(EmbeddedData.ReadInt32(17940) <> 0, partOne, partTwo)
-			Me._second = second
-			Me._third = third
-			Me._fourth = fourth
-			Me._fifth = fifth
-			Me._sixth = sixth
-			Me._seventh = seventh
+			MyBase.New(EmbeddedData.ReadInt32(17940) <> 0, modulus, privateExponent)
+			Me._publicExponent = publicExponent
+			Me._p = p
+			Me._q = q
+			Me._dP = dP
+			Me._dQ = dQ
+			Me._qInv = qInv
 		End Sub
 
 		Friend Function Serialize() As Byte()
-			Dim partOneBytes() As Byte = Me.PartOne.ToByteArrayUnsigned()
-			Dim partTwoBytes() As Byte = Me.PartTwo.ToByteArrayUnsigned()
-			Dim secondBytes() As Byte = Me._second.ToByteArrayUnsigned()
-			Dim thirdBytes() As Byte = Me._third.ToByteArrayUnsigned()
-			Dim fourthBytes() As Byte = Me._fourth.ToByteArrayUnsigned()
-			Dim fifthBytes() As Byte = Me._fifth.ToByteArrayUnsigned()
-			Dim sixthBytes() As Byte = Me._sixth.ToByteArrayUnsigned()
-			Dim seventhBytes() As Byte = Me._seventh.ToByteArrayUnsigned()
+			Dim modulusBytes() As Byte = Me.Modulus.ToByteArrayUnsigned()
+			Dim privateExponentBytes() As Byte = Me.Exponent.ToByteArrayUnsigned()
+			Dim publicExponentBytes() As Byte = Me._publicExponent.ToByteArrayUnsigned()
+			Dim pBytes() As Byte = Me._p.ToByteArrayUnsigned()
+			Dim qBytes() As Byte = Me._q.ToByteArrayUnsigned()
+			Dim dPBytes() As Byte = Me._dP.ToByteArrayUnsigned()
+			Dim dQBytes() As Byte = Me._dQ.ToByteArrayUnsigned()
+			Dim qInvBytes() As Byte = Me._qInv.ToByteArrayUnsigned()
 			' The buffer is sized as a fixed header length plus the sum of all eight field byte
 			' lengths.
-			Dim result(EmbeddedData.ReadInt32(17684) + partOneBytes.Length + partTwoBytes.Length + secondBytes.Length + thirdBytes.Length + fourthBytes.Length + fifthBytes.Length + sixthBytes.Length + seventhBytes.Length - 1) As Byte
+			Dim result(EmbeddedData.ReadInt32(17684) + modulusBytes.Length + privateExponentBytes.Length + publicExponentBytes.Length + pBytes.Length + qBytes.Length + dPBytes.Length + dQBytes.Length + qInvBytes.Length - 1) As Byte
 			result(EmbeddedData.ReadInt32(17688)) = CByte(EmbeddedData.ReadInt32(17692))
-			' The header stores the size of _fourth, converted to Short, even though it sits ahead
+			' The header stores the size of _q, converted to Short, even though it sits ahead
 			' of every field.
-			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._fourth.GetLengthofByteArrayUnsigned()))
+			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._q.GetLengthofByteArrayUnsigned()))
 			sizeBytes.CopyTo(result, EmbeddedData.ReadInt32(17696))
 			Dim position As Integer = EmbeddedData.ReadInt32(17700)
-			position = ByteStream.WriteField(partOneBytes, result, position)
-			position = ByteStream.WriteField(partTwoBytes, result, position)
-			position = ByteStream.WriteField(secondBytes, result, position)
-			position = ByteStream.WriteField(thirdBytes, result, position)
-			position = ByteStream.WriteField(fourthBytes, result, position)
-			position = ByteStream.WriteField(fifthBytes, result, position)
-			position = ByteStream.WriteField(sixthBytes, result, position)
-			position = ByteStream.WriteField(seventhBytes, result, position)
+			position = ByteStream.WriteField(modulusBytes, result, position)
+			position = ByteStream.WriteField(privateExponentBytes, result, position)
+			position = ByteStream.WriteField(publicExponentBytes, result, position)
+			position = ByteStream.WriteField(pBytes, result, position)
+			position = ByteStream.WriteField(qBytes, result, position)
+			position = ByteStream.WriteField(dPBytes, result, position)
+			position = ByteStream.WriteField(dQBytes, result, position)
+			position = ByteStream.WriteField(qInvBytes, result, position)
 			Return result
 		End Function
 
 		''' <summary>
-		''' Writes the same header as Serialize but only PartOne and PartTwo, so its output is
-		''' shorter than a full record.
+		''' Writes the same header as Serialize but only the modulus and the private exponent, so its
+		''' output is shorter than a full record.
 		''' </summary>
 		Friend Function SerializeHeader() As Byte()
-			Dim partOneBytes() As Byte = Me.PartOne.ToByteArrayUnsigned()
-			Dim partTwoBytes() As Byte = Me.PartTwo.ToByteArrayUnsigned()
-			Dim result(partOneBytes.Length + partTwoBytes.Length + EmbeddedData.ReadInt32(17704) - 1) As Byte
+			Dim modulusBytes() As Byte = Me.Modulus.ToByteArrayUnsigned()
+			Dim privateExponentBytes() As Byte = Me.Exponent.ToByteArrayUnsigned()
+			Dim result(modulusBytes.Length + privateExponentBytes.Length + EmbeddedData.ReadInt32(17704) - 1) As Byte
 			result(EmbeddedData.ReadInt32(17708)) = CByte(EmbeddedData.ReadInt32(17712))
-			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._fourth.GetLengthofByteArrayUnsigned()))
+			Dim sizeBytes() As Byte = BitConverter.GetBytes(CShort(Me._q.GetLengthofByteArrayUnsigned()))
 			sizeBytes.CopyTo(result, EmbeddedData.ReadInt32(17716))
 			Dim position As Integer = EmbeddedData.ReadInt32(17720)
-			position = ByteStream.WriteField(partOneBytes, result, position)
-			position = ByteStream.WriteField(partTwoBytes, result, position)
+			position = ByteStream.WriteField(modulusBytes, result, position)
+			position = ByteStream.WriteField(privateExponentBytes, result, position)
 			Return result
 		End Function
 
 		Friend Shared Function Parse(ByVal data As Byte()) As BlobSet
 			Dim position As Integer = EmbeddedData.ReadInt32(17724)
-			Dim partOneBytes() As Byte = ByteStream.ReadField(data, position)
-			' Fields are read in the order Serialize writes them (partOne, partTwo, then second to
-			' seventh). Unlike ReadRecord, errors here are not wrapped.
-			Dim partTwoBytes() As Byte = ByteStream.ReadField(data, position)
-			Dim secondBytes() As Byte = ByteStream.ReadField(data, position)
-			Dim thirdBytes() As Byte = ByteStream.ReadField(data, position)
-			Dim fourthBytes() As Byte = ByteStream.ReadField(data, position)
-			Dim fifthBytes() As Byte = ByteStream.ReadField(data, position)
-			Dim sixthBytes() As Byte = ByteStream.ReadField(data, position)
-			Dim seventhBytes() As Byte = ByteStream.ReadField(data, position)
+			Dim modulusBytes() As Byte = ByteStream.ReadField(data, position)
+			' Fields are read in the order Serialize writes them (the modulus, the private
+			' exponent, then the other six). Unlike ReadRecord, errors here are not wrapped.
+			Dim privateExponentBytes() As Byte = ByteStream.ReadField(data, position)
+			Dim publicExponentBytes() As Byte = ByteStream.ReadField(data, position)
+			Dim pBytes() As Byte = ByteStream.ReadField(data, position)
+			Dim qBytes() As Byte = ByteStream.ReadField(data, position)
+			Dim dPBytes() As Byte = ByteStream.ReadField(data, position)
+			Dim dQBytes() As Byte = ByteStream.ReadField(data, position)
+			Dim qInvBytes() As Byte = ByteStream.ReadField(data, position)
 			Return New BlobSet(
-				New BigInteger(EmbeddedData.ReadInt32(17728), partOneBytes),
-				New BigInteger(EmbeddedData.ReadInt32(17732), secondBytes),
-				New BigInteger(EmbeddedData.ReadInt32(17736), partTwoBytes),
-				New BigInteger(EmbeddedData.ReadInt32(17740), thirdBytes),
-				New BigInteger(EmbeddedData.ReadInt32(17744), fourthBytes),
-				New BigInteger(EmbeddedData.ReadInt32(17748), fifthBytes),
-				New BigInteger(EmbeddedData.ReadInt32(17752), sixthBytes),
-				New BigInteger(EmbeddedData.ReadInt32(17756), seventhBytes))
+				New BigInteger(EmbeddedData.ReadInt32(17728), modulusBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17732), publicExponentBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17736), privateExponentBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17740), pBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17744), qBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17748), dPBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17752), dQBytes),
+				New BigInteger(EmbeddedData.ReadInt32(17756), qInvBytes))
 		End Function
 
 		Private Shared Function ReadInt(ByVal data As Byte(), ByVal offset As Integer) As Integer
@@ -180,8 +180,8 @@ Namespace App
 					Array.Reverse(lastPart)
 				End If
 
-				' Construction order differs from read order: fullPart becomes partOne, fixedPart
-				' second, lastPart partTwo.
+				' Construction order differs from read order: fullPart becomes the modulus, fixedPart
+				' the public exponent, lastPart the private exponent.
 				Return New BlobSet(
 					New BigInteger(EmbeddedData.ReadInt32(17908), fullPart),
 					New BigInteger(EmbeddedData.ReadInt32(17912), fixedPart),
@@ -198,39 +198,39 @@ Namespace App
 			End Try
 		End Function
 
-		Friend ReadOnly Property Second() As BigInteger
+		Friend ReadOnly Property PublicExponent() As BigInteger
 			Get
-				Return Me._second
+				Return Me._publicExponent
 			End Get
 		End Property
 
-		Friend ReadOnly Property Third() As BigInteger
+		Friend ReadOnly Property P() As BigInteger
 			Get
-				Return Me._third
+				Return Me._p
 			End Get
 		End Property
 
-		Friend ReadOnly Property Fourth() As BigInteger
+		Friend ReadOnly Property Q() As BigInteger
 			Get
-				Return Me._fourth
+				Return Me._q
 			End Get
 		End Property
 
-		Friend ReadOnly Property Fifth() As BigInteger
+		Friend ReadOnly Property DP() As BigInteger
 			Get
-				Return Me._fifth
+				Return Me._dP
 			End Get
 		End Property
 
-		Friend ReadOnly Property Sixth() As BigInteger
+		Friend ReadOnly Property DQ() As BigInteger
 			Get
-				Return Me._sixth
+				Return Me._dQ
 			End Get
 		End Property
 
-		Friend ReadOnly Property Seventh() As BigInteger
+		Friend ReadOnly Property QInv() As BigInteger
 			Get
-				Return Me._seventh
+				Return Me._qInv
 			End Get
 		End Property
 

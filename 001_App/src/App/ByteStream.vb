@@ -28,18 +28,6 @@ Friend Class ByteStream
         End Get
     End Property
 
-    Friend ReadOnly Property PartOne As BigInteger
-        Get
-            Return Me.Modulus
-        End Get
-    End Property
-
-    Friend ReadOnly Property PartTwo As BigInteger
-        Get
-            Return Me.Exponent
-        End Get
-    End Property
-
     ''' <summary>
     ''' Reads the two parts from where BlobSet.SerializeHeader writes them, in the same order.
     ''' </summary>
@@ -123,34 +111,34 @@ Friend Class SegmentSource
 End Class
 
 ''' <summary>
-''' A SegmentSource with the public exponent (Second) and the certainty of the prime test (Limit).
+''' A SegmentSource with the public exponent and the certainty of the prime test.
 ''' Built from a source and size alone, it has neither.
 ''' </summary>
 Friend NotInheritable Class SegmentInfo
     Inherits SegmentSource
 
-    Private ReadOnly _second As BigInteger
-    Private ReadOnly _limit As Integer
+    Private ReadOnly _publicExponent As BigInteger
+    Private ReadOnly _certainty As Integer
 
     Friend Sub New(ByVal source As Org.BouncyCastle.Security.SecureRandom, ByVal size As Integer)
         MyBase.New(source, size)
     End Sub
 
-    Friend Sub New(ByVal second As BigInteger, ByVal source As Org.BouncyCastle.Security.SecureRandom, ByVal size As Integer, ByVal limit As Integer)
+    Friend Sub New(ByVal publicExponent As BigInteger, ByVal source As Org.BouncyCastle.Security.SecureRandom, ByVal size As Integer, ByVal certainty As Integer)
         MyBase.New(source, size)
-        Me._second = second
-        Me._limit = limit
+        Me._publicExponent = publicExponent
+        Me._certainty = certainty
     End Sub
 
-    Friend ReadOnly Property Second As BigInteger
+    Friend ReadOnly Property PublicExponent As BigInteger
         Get
-            Return Me._second
+            Return Me._publicExponent
         End Get
     End Property
 
-    Friend ReadOnly Property Limit As Integer
+    Friend ReadOnly Property Certainty As Integer
         Get
-            Return Me._limit
+            Return Me._certainty
         End Get
     End Property
 

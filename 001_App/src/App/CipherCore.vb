@@ -59,22 +59,22 @@ Friend NotInheritable Class CipherCore
     End Function
 
     Friend Function MixBlocks(ByVal input As BigInteger) As BigInteger
-        ' With the split key, the power is taken modulo third and fourth separately, then joined
-        ' by the Chinese remainder rule ((first - second) * seventh mod third) * fourth + second.
-        ' For example, third 5, fourth 3, first 2, second 1, seventh 2 give 2 * 3 + 1 = 7.
+        ' With the split key, the power is taken modulo p and q separately, then joined by the
+        ' Chinese remainder rule ((first - second) * qInv mod p) * q + second.
+        ' For example, p 5, q 3, first 2, second 1, qInv 2 give 2 * 3 + 1 = 7.
         If TypeOf _key Is BlobSet Then
             Dim blobs As BlobSet = DirectCast(_key, BlobSet)
-            Dim third As BigInteger = blobs.Third
-            Dim fourth As BigInteger = blobs.Fourth
-            Dim fifth As BigInteger = blobs.Fifth
-            Dim sixth As BigInteger = blobs.Sixth
-            Dim seventh As BigInteger = blobs.Seventh
-            Dim first As BigInteger = input.Remainder(third).ModPow(fifth, third)
-            Dim second As BigInteger = input.Remainder(fourth).ModPow(sixth, fourth)
+            Dim p As BigInteger = blobs.P
+            Dim q As BigInteger = blobs.Q
+            Dim dP As BigInteger = blobs.DP
+            Dim dQ As BigInteger = blobs.DQ
+            Dim qInv As BigInteger = blobs.QInv
+            Dim first As BigInteger = input.Remainder(p).ModPow(dP, p)
+            Dim second As BigInteger = input.Remainder(q).ModPow(dQ, q)
             Dim mixed As BigInteger = first.Subtract(second)
-            mixed = mixed.Multiply(seventh)
-            mixed = mixed.Mod(third)
-            Dim result As BigInteger = mixed.Multiply(fourth)
+            mixed = mixed.Multiply(qInv)
+            mixed = mixed.Mod(p)
+            Dim result As BigInteger = mixed.Multiply(q)
             result = result.Add(second)
             Return result
         End If

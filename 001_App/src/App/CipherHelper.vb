@@ -45,8 +45,7 @@ Friend NotInheritable Class CipherHelper
     Friend Shared Function CreateTransform(ByVal size As Integer) As ValidatedPair
         Dim search As New SegmentSearch()
         search.SetSegment(New SegmentInfo(New Org.BouncyCastle.Security.SecureRandom(), size))
-        Dim pair As ValidatedPair = search.FindBestPair()
-        Return pair
+        Return search.GenerateKeyPair()
     End Function
 
     Friend Shared Function EncryptBytes(ByVal data As Byte(), ByVal key As Byte()) As Byte()

@@ -11,7 +11,7 @@ Friend NotInheritable Class SegmentSearch
     ''' Created once per type and shared by every instance, so all wrapped segments use the same
     ''' seed.
     ''' </summary>
-    Private Shared ReadOnly _seed As BigInteger = BigInteger.ValueOf(EmbeddedData.ReadInt32(17644))
+    Private Shared ReadOnly _defaultPublicExponent As BigInteger = BigInteger.ValueOf(EmbeddedData.ReadInt32(17644))
 #End Region
 
 #Region "Publics"
@@ -28,7 +28,7 @@ Friend NotInheritable Class SegmentSearch
     Friend Sub SetSegment(segment As SegmentSource)
         If TypeOf segment Is SegmentInfo Then
             Me._segment = DirectCast(segment, SegmentInfo)
-        Else : Me._segment = New SegmentInfo(_seed,
+        Else : Me._segment = New SegmentInfo(_defaultPublicExponent,
                                             segment.Source,
                                             segment.Size,
                                             EmbeddedData.ReadInt32(17616))
@@ -39,51 +39,51 @@ Friend NotInheritable Class SegmentSearch
     ''' SetSegment must run first; with _segment still Nothing the first member access throws
     ''' NullReferenceException.
     ''' </summary>
-    Friend Function FindBestPair() As ValidatedPair
-        Dim lSplitLine As BigInteger
-        Dim lTopLeft As BigInteger
-        Dim lBotRight As BigInteger
-        Dim lSplitRegion As BigInteger
-        Dim lOffset As BigInteger
-        Dim lOrigin As BigInteger
-        Dim tmpX As Integer = (Me._segment.Size + EmbeddedData.ReadInt32(17620)) \ EmbeddedData.ReadInt32(17624)
-        ' tmpX + tmpY always equals Size, e.g. Size 100 with tmpX 48 gives tmpY 52, which is what
-        ' the BitLength check in the second loop relies on.
-        Dim tmpY As Integer = Me._segment.Size - tmpX
+    Friend Function GenerateKeyPair() As ValidatedPair
+        Dim phi As BigInteger
+        Dim pMinusOne As BigInteger
+        Dim qMinusOne As BigInteger
+        Dim privateExponent As BigInteger
+        Dim modulus As BigInteger
+        Dim publicExponent As BigInteger
+        Dim pBitLength As Integer = (Me._segment.Size + EmbeddedData.ReadInt32(17620)) \ EmbeddedData.ReadInt32(17624)
+        ' pBitLength + qBitLength always equals Size, e.g. Size 100 with pBitLength 48 gives
+        ' qBitLength 52, which is what the BitLength check in the second loop relies on.
+        Dim qBitLength As Integer = Me._segment.Size - pBitLength
 
-        Dim lSnapColumn As BigInteger
-        Dim lCurrentPosition As BigInteger
+        Dim swap As BigInteger
+        Dim p As BigInteger
 
-        Dim lDistControl As BigInteger
+        Dim q As BigInteger
 
-        lOrigin = Me._segment.Second
+        publicExponent = Me._segment.PublicExponent
         ' There is no retry limit: the loop only ends when a freshly built candidate passes all
         ' three checks.
         Do
-            lCurrentPosition = New BigInteger(tmpX, EmbeddedData.ReadInt32(17628), Me._segment.Source)
-            If Not Object.Equals(lCurrentPosition.Mod(lOrigin), BigInteger.One) Then
-                If lCurrentPosition.IsProbablePrime(Me._segment.Limit) Then
-                    If Object.Equals(lOrigin.Gcd(lCurrentPosition.Subtract(BigInteger.One)), BigInteger.One) Then
+            p = New BigInteger(pBitLength, EmbeddedData.ReadInt32(17628), Me._segment.Source)
+            If Not Object.Equals(p.Mod(publicExponent), BigInteger.One) Then
+                If p.IsProbablePrime(Me._segment.Certainty) Then
+                    If Object.Equals(publicExponent.Gcd(p.Subtract(BigInteger.One)), BigInteger.One) Then
                         Exit Do
                     End If
                 End If
             End If
         Loop
         ' The second candidate must differ from the first. When the combined length misses Size,
-        ' the first candidate is replaced by the merge and the search goes on, so lCurrentPosition
-        ' can change here.
+        ' the first candidate is replaced by the merge and the search goes on, so p can
+        ' change here.
         Do
-            lDistControl = New BigInteger(tmpY, EmbeddedData.ReadInt32(17632), Me._segment.Source)
-            If Not Object.Equals(lDistControl, lCurrentPosition) Then
-                If Not Object.Equals(lDistControl.Mod(lOrigin), BigInteger.One) Then
-                    If lDistControl.IsProbablePrime(Me._segment.Limit) Then
-                        If Object.Equals(lOrigin.Gcd(lDistControl.Subtract(BigInteger.One)), BigInteger.One) Then
-                            ' lOffset is only assigned on this path, and the loop only exits after
+            q = New BigInteger(qBitLength, EmbeddedData.ReadInt32(17632), Me._segment.Source)
+            If Not Object.Equals(q, p) Then
+                If Not Object.Equals(q.Mod(publicExponent), BigInteger.One) Then
+                    If q.IsProbablePrime(Me._segment.Certainty) Then
+                        If Object.Equals(publicExponent.Gcd(q.Subtract(BigInteger.One)), BigInteger.One) Then
+                            ' modulus is only assigned on this path, and the loop only exits after
                             ' it, so it is always set below.
-                            lOffset = lCurrentPosition.Multiply(lDistControl)
-                            If lOffset.BitLength = Me._segment.Size Then
+                            modulus = p.Multiply(q)
+                            If modulus.BitLength = Me._segment.Size Then
                                 Exit Do
-                            Else : lCurrentPosition = lCurrentPosition.Max(lDistControl)
+                            Else : p = p.Max(q)
                             End If
                         End If
                     End If
@@ -92,22 +92,22 @@ Friend NotInheritable Class SegmentSearch
         Loop
 
         ' Orders the two candidates by CompareTo; every value built below depends on which one
-        ' ends up in lCurrentPosition.
-        If lCurrentPosition.CompareTo(lDistControl) < EmbeddedData.ReadInt32(17636) Then
-            lSnapColumn = lCurrentPosition
-            lCurrentPosition = lDistControl
-            lDistControl = lSnapColumn
+        ' ends up in p.
+        If p.CompareTo(q) < EmbeddedData.ReadInt32(17636) Then
+            swap = p
+            p = q
+            q = swap
         End If
-        lTopLeft = lCurrentPosition.Subtract(BigInteger.One)
-        lBotRight = lDistControl.Subtract(BigInteger.One)
-        lSplitLine = lTopLeft.Multiply(lBotRight)
-        lSplitRegion = lOrigin.ModInverse(lSplitLine)
-        Dim lTopRight As BigInteger = lSplitRegion.Remainder(lTopLeft)
-        Dim lBotLeft As BigInteger = lSplitRegion.Remainder(lBotRight)
-        Dim lSpan As BigInteger = lDistControl.ModInverse(lCurrentPosition)
+        pMinusOne = p.Subtract(BigInteger.One)
+        qMinusOne = q.Subtract(BigInteger.One)
+        phi = pMinusOne.Multiply(qMinusOne)
+        privateExponent = publicExponent.ModInverse(phi)
+        Dim dP As BigInteger = privateExponent.Remainder(pMinusOne)
+        Dim dQ As BigInteger = privateExponent.Remainder(qMinusOne)
+        Dim qInv As BigInteger = q.ModInverse(p)
 
-        Return New ValidatedPair(New ByteStream(EmbeddedData.ReadInt32(17640) <> 0, lOffset, lOrigin),
-                                    New BlobSet(lOffset, lOrigin, lSplitRegion, lCurrentPosition, lDistControl, lTopRight, lBotLeft, lSpan))
+        Return New ValidatedPair(New ByteStream(EmbeddedData.ReadInt32(17640) <> 0, modulus, publicExponent),
+                                    New BlobSet(modulus, publicExponent, privateExponent, p, q, dP, dQ, qInv))
     End Function
 #End Region
 End Class
