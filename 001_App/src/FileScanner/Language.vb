@@ -6,10 +6,10 @@ Namespace FileScanner
 Public Class Language
 
     Public Sub New()
-        App.SingletonHolder078.Invoke(Me, String.Empty)
-        App.Holder1113.Invoke(Me, String.Empty)
-        App.Holder28.Invoke(Me, String.Empty)
-        App.Holder61.Invoke(Me, String.Empty)
+        Me.NameCulture = String.Empty
+        Me.TwoLetterISOLanguageName = String.Empty
+        Me.DisplayName = String.Empty
+        Me.NativeName = String.Empty
     End Sub
 
     ''' <summary>
