@@ -38,12 +38,11 @@ Friend NotInheritable Class GlobalHotKey
 
 #Region "Publics"
     Public Sub New(ByVal windowHandle As IntPtr)
-        Ctrl2 = EmbeddedData.ReadInt32(1692) <> 0
-        Alt2 = EmbeddedData.ReadInt32(1696) <> 0
-        Shift2 = EmbeddedData.ReadInt32(1700) <> 0
+        Ctrl = EmbeddedData.ReadInt32(1692) <> 0
+        Alt = EmbeddedData.ReadInt32(1696) <> 0
+        Shift = EmbeddedData.ReadInt32(1700) <> 0
         Key = CType(EmbeddedData.ReadInt32(1704), Keys)
         _LastErrorMessage = String.Empty
-        Handle = IntPtr.Zero
         Me.Handle = windowHandle
     End Sub
     ''' <summary>
@@ -52,15 +51,15 @@ Friend NotInheritable Class GlobalHotKey
     ''' </summary>
     Public Sub New(ByVal windowHandle As IntPtr, ByVal useCtrl As Boolean, ByVal useAlt As Boolean, ByVal useShift As Boolean, ByVal hotKey As Keys)
         Me.New(windowHandle)
-        Me.Ctrl2 = useCtrl
-        Me.Alt2 = useAlt
-        Me.Shift2 = useShift
+        Me.Ctrl = useCtrl
+        Me.Alt = useAlt
+        Me.Shift = useShift
         Me.Key = hotKey
     End Sub
 
-    Friend Property Ctrl2 As Boolean
-    Friend Property Alt2 As Boolean
-    Friend Property Shift2 As Boolean
+    Friend Property Ctrl As Boolean
+    Friend Property Alt As Boolean
+    Friend Property Shift As Boolean
     Friend Property Key As Keys
 
     Friend ReadOnly Property LastErrorMessage As String
@@ -70,7 +69,7 @@ Friend NotInheritable Class GlobalHotKey
     End Property
 
     ''' <summary>
-    ''' Derived from the modifiers, key and window handle. Changing Ctrl2, Alt2, Shift2 or Key after
+    ''' Derived from the modifiers, key and window handle. Changing Ctrl, Alt, Shift or Key after
     ''' Register makes Unregister pass a different id, so unregister before changing them.
     ''' </summary>
     Friend ReadOnly Property KeyId As Integer
@@ -89,13 +88,13 @@ Friend NotInheritable Class GlobalHotKey
         Get
             ' Modifier names are appended in Ctrl, Alt, Shift order.
             Dim lNames As New StringBuilder("")
-            If Me.Ctrl2 Then
+            If Me.Ctrl Then
                 lNames.Append(StringTable.ReadString(4872))
             End If
-            If Me.Alt2 Then
+            If Me.Alt Then
                 lNames.Append(StringTable.ReadString(4883))
             End If
-            If Me.Shift2 Then
+            If Me.Shift Then
                 lNames.Append(StringTable.ReadString(4892))
             End If
             Return lNames.ToString()
@@ -112,13 +111,13 @@ Friend NotInheritable Class GlobalHotKey
     Private ReadOnly Property ModifierValue As Integer
         Get
             Dim lValue As Integer = EmbeddedData.ReadInt32(1576)
-            If Me.Ctrl2 Then
+            If Me.Ctrl Then
                 lValue = lValue + EmbeddedData.ReadInt32(1580)
             End If
-            If Me.Shift2 Then
+            If Me.Shift Then
                 lValue = lValue + EmbeddedData.ReadInt32(1584)
             End If
-            If Me.Alt2 Then
+            If Me.Alt Then
                 lValue = lValue + EmbeddedData.ReadInt32(1588)
             End If
             Return lValue
@@ -128,28 +127,28 @@ Friend NotInheritable Class GlobalHotKey
 #Region "Funcs"
     Friend Sub LoadSettings()
         ' Expects the shape SaveSettings writes: modifier names, then the key as a number.
-        Dim lFromSettings As String = CStr(FileScanner.UserSettings.Default.GlobalHotKey).Trim()
+        Dim lFromSettings As String = FileScanner.UserSettings.Default.GlobalHotKey.Trim()
 
         If Not String.IsNullOrEmpty(lFromSettings) Then
-            Me.Ctrl2 = lFromSettings.Contains(StringTable.ReadString(4918))
-            Me.Shift2 = lFromSettings.Contains(StringTable.ReadString(4927))
-            Me.Alt2 = lFromSettings.Contains(StringTable.ReadString(4938))
+            Me.Ctrl = lFromSettings.Contains(StringTable.ReadString(4918))
+            Me.Shift = lFromSettings.Contains(StringTable.ReadString(4927))
+            Me.Alt = lFromSettings.Contains(StringTable.ReadString(4938))
 
             ' The key falls back to this value when the key text is too short to parse.
             Me.Key = CType(EmbeddedData.ReadInt32(1592), Keys)
-            Dim lKeyConsumed As String = ""
+            Dim lKeyText As String = ""
             If lFromSettings.Contains(StringTable.ReadString(4945)) Then
                 If lFromSettings.IndexOf(ChrW(EmbeddedData.ReadInt32(1596))) < (lFromSettings.Length - EmbeddedData.ReadInt32(1600)) Then
-                    lKeyConsumed = lFromSettings.Substring(lFromSettings.IndexOf(ChrW(EmbeddedData.ReadInt32(1604))) + EmbeddedData.ReadInt32(1608))
-                Else : lKeyConsumed = lFromSettings
+                    lKeyText = lFromSettings.Substring(lFromSettings.IndexOf(ChrW(EmbeddedData.ReadInt32(1604))) + EmbeddedData.ReadInt32(1608))
+                Else : lKeyText = lFromSettings
                 End If
-            Else : lKeyConsumed = lFromSettings
+            Else : lKeyText = lFromSettings
             End If
 
-            If lKeyConsumed.Length > EmbeddedData.ReadInt32(1612) Then
+            If lKeyText.Length > EmbeddedData.ReadInt32(1612) Then
                 ' Enum.TryParse accepts a member name or a numeric string, so the numeric code
                 ' written by SaveSettings reads back.
-                If [Enum].TryParse(Of Keys)(lKeyConsumed, Me.Key) Then
+                If [Enum].TryParse(Of Keys)(lKeyText, Me.Key) Then
                 Else
                     Me.Key = CType(EmbeddedData.ReadInt32(1616), Keys)
                 End If
@@ -238,7 +237,7 @@ Friend NotInheritable Class GlobalHotKey
 
     Friend Shared Function CharFromKey(ByVal keyCode As Int32, ByVal shiftPressed As Boolean) As String
         Dim lKeysBuffer(EmbeddedData.ReadInt32(1664) - 1) As Byte
-        Dim lReturnBuffer As Int32
+        Dim lCharCount As Int32
         Dim lBuffer As Int32
         ' Only this byte of the state array is set, so every other key reads as released.
         Dim lKeyBufferStartOffset As Int32 = EmbeddedData.ReadInt32(1668)
@@ -246,10 +245,10 @@ Friend NotInheritable Class GlobalHotKey
             lKeysBuffer(lKeyBufferStartOffset) = CByte(EmbeddedData.ReadInt32(1672))
         End If
 
-        lReturnBuffer = ToAscii(keyCode, EmbeddedData.ReadInt32(1676), lKeysBuffer, lBuffer, CType(EmbeddedData.ReadInt32(1680), MenuState))
+        lCharCount = ToAscii(keyCode, EmbeddedData.ReadInt32(1676), lKeysBuffer, lBuffer, CType(EmbeddedData.ReadInt32(1680), MenuState))
 
         ' ToAscii reports how many characters it wrote; only the accepted counts produce text.
-        If lReturnBuffer = EmbeddedData.ReadInt32(1684) OrElse lReturnBuffer = EmbeddedData.ReadInt32(1688) Then
+        If lCharCount = EmbeddedData.ReadInt32(1684) OrElse lCharCount = EmbeddedData.ReadInt32(1688) Then
             Return ChrW(lBuffer).ToString()
         End If
 

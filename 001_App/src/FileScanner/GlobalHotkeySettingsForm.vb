@@ -24,9 +24,9 @@ Friend NotInheritable Class GlobalHotkeySettingsForm
 		' MainForm must be set before Load when no hotkey exists yet.
 		If AppState.HotKey Is Nothing Then AppState.HotKey = New GlobalHotKey(Me.MainForm.Handle)
 		With AppState.HotKey
-			CtrlCheckEdit.Checked = .Ctrl2
-			AltCheckEdit.Checked = .Alt2
-			ShiftCheckEdit.Checked = .Shift2
+			CtrlCheckEdit.Checked = .Ctrl
+			AltCheckEdit.Checked = .Alt
+			ShiftCheckEdit.Checked = .Shift
 			KeyTextEdit.Text = .KeyName
 			' OK without a key press keeps the current key.
 			NewKeyValue = .Key
@@ -68,9 +68,9 @@ Friend NotInheritable Class GlobalHotkeySettingsForm
 	Private Sub OnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OkButton.Click
 
 		With AppState.HotKey
-			.Ctrl2 = CtrlCheckEdit.Checked
-			.Alt2 = AltCheckEdit.Checked
-			.Shift2 = ShiftCheckEdit.Checked
+			.Ctrl = CtrlCheckEdit.Checked
+			.Alt = AltCheckEdit.Checked
+			.Shift = ShiftCheckEdit.Checked
 
 			.Key = NewKeyValue
 
@@ -78,9 +78,9 @@ Friend NotInheritable Class GlobalHotkeySettingsForm
 			' The clear case skips Register and saves with every modifier off; the old hotkey was
 			' already unregistered above.
 			If NewKeyValue = Keys.Tab Then
-				.Ctrl2 = False
-				.Alt2 = False
-				.Shift2 = False
+				.Ctrl = False
+				.Alt = False
+				.Shift = False
 				.SaveSettings()
 
 			ElseIf .Register() Then
