@@ -50,8 +50,8 @@ Friend Module AppPaths
     ''' returned Bitmap, and Img is not disposed here.
     ''' </summary>
     Friend Function ResizeImage(ByVal Img As Image, ByVal ImgSize As Size, Optional ByVal FixedSize As Boolean = True) As Image
-        Dim img_width As Integer
-        Dim img_height As Integer
+        Dim newWidth As Integer
+        Dim newHeight As Integer
         If FixedSize Then
             Dim imgHeight As Integer = Img.Height
             Dim imgWidth As Integer = Img.Width
@@ -62,17 +62,17 @@ Friend Module AppPaths
             ' Taking the smaller ratio makes the result fit inside ImgSize; e.g. 800x600 into
             ' 200x200 gives 0.25 and 0.333, so 0.25 and 200x150.
             Dim scale As Single = If((scaleHeight < scaleWidth), scaleHeight, scaleWidth)
-            img_width = CInt((imgWidth * scale))
-            img_height = CInt((imgHeight * scale))
+            newWidth = CInt((imgWidth * scale))
+            newHeight = CInt((imgHeight * scale))
         Else
-            img_width = ImgSize.Width
-            img_height = ImgSize.Height
+            newWidth = ImgSize.Width
+            newHeight = ImgSize.Height
         End If
         ' A computed width or height of zero makes the Bitmap constructor throw.
-        Dim newImg As Image = New Bitmap(img_width, img_height)
+        Dim newImg As Image = New Bitmap(newWidth, newHeight)
         Using graph As Graphics = System.Drawing.Graphics.FromImage(newImg)
             graph.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-            graph.DrawImage(Img, 0, 0, img_width, img_height)
+            graph.DrawImage(Img, 0, 0, newWidth, newHeight)
         End Using
         Return newImg
     End Function

@@ -94,18 +94,16 @@ Friend NotInheritable Class DirectoryScanner
         FoldersFound = New List(Of String)
         FilesFound = New List(Of FoundFile)
         Dim Folders As New List(Of String)
-        Dim step1 As Integer
-        Dim noFolderExcludes As Boolean
+        Dim batchEnd As Integer
         Dim totalEnumeration As Int32 = 0I
         Folders.AddRange(StartDirectories)
 
         FolderCount = Folders.Count()
         FileCount = 0I
         Dim LockObject As Object = New Object
-        step1 = 0
+        batchEnd = 0
         Dim NoExtensionFilter As Boolean = FileExtensions.Count() = 0
         Dim SkipPrefixExcludes As Boolean = ExcludeFilesThatBeginWith.Count() = 0
-        noFolderExcludes = ExcludeFolders.Count() = 0
         ' FolderCount rises as subfolders are queued, so the loop ends only after every queued
         ' folder has been enumerated.
         While totalEnumeration < FolderCount
@@ -113,12 +111,12 @@ Friend NotInheritable Class DirectoryScanner
                 e.Cancel = True
                 Exit While
             End If
-            step1 = FolderCount
+            batchEnd = FolderCount
             ' Folders grows while this pass runs, so each pass covers only the indices queued
             ' before it. With more than 50 pending, a pass takes 20. For example, totalEnumeration
-            ' 0 and FolderCount 120 give step1 20, while FolderCount 30 gives step1 30.
-            If step1 - totalEnumeration > 50 Then step1 = totalEnumeration + 20
-            Parallel.For(totalEnumeration, step1,
+            ' 0 and FolderCount 120 give batchEnd 20, while FolderCount 30 gives batchEnd 30.
+            If batchEnd - totalEnumeration > 50 Then batchEnd = totalEnumeration + 20
+            Parallel.For(totalEnumeration, batchEnd,
                            Sub(i As Int32)
                                ' Setting e.Cancel is what makes RunWorkerCompleted report
                                ' Cancelled = True.
@@ -142,8 +140,8 @@ Friend NotInheritable Class DirectoryScanner
                                        Exit Sub
                                    End If
                                    ' Get Files
-                                   Dim HND As NativeMethods.FindData
-                                   WorkingFileHandle = NativeMethods.FindFirstFile(localDirectory & "\*", HND)
+                                   Dim findData As NativeMethods.FindData
+                                   WorkingFileHandle = NativeMethods.FindFirstFile(localDirectory & "\*", findData)
                                    Try
                                        ' A folder whose handle is invalid stays in FoldersFound
                                        ' but adds nothing. Finally still runs.
@@ -153,36 +151,36 @@ Friend NotInheritable Class DirectoryScanner
                                        Do
                                            ' The "\*" pattern also returns the "." and ".."
                                            ' entries, which must be skipped to avoid rescanning.
-                                           If HND.cFileName <> "." AndAlso HND.cFileName <> ".." Then
+                                           If findData.cFileName <> "." AndAlso findData.cFileName <> ".." Then
 
-                                               ' Attribute 16 is the directory flag. Every entry
+                                               ' FileAttributes.Directory marks a folder. Every entry
                                                ' without it is treated as a file.
-                                               If ((HND.dwFileAttributes And 16) = 0) Then
+                                               If ((findData.dwFileAttributes And IO.FileAttributes.Directory) = 0) Then
                                                    fileEntry = New FoundFile
                                                    fileEntry.PathName = localDirectory
-                                                   fileEntry.Extension = HND.cFileName.Substring(HND.cFileName.LastIndexOf("."c) + 1).ToLower().Trim()
+                                                   fileEntry.Extension = findData.cFileName.Substring(findData.cFileName.LastIndexOf("."c) + 1).ToLower().Trim()
                                                    ' BinarySearch needs FileExtensions sorted. Entries
                                                    ' must be lowercase with no dot. A name with no dot
                                                    ' yields the whole name as its extension, because
                                                    ' LastIndexOf returns -1.
                                                    If NoExtensionFilter OrElse FileExtensions.BinarySearch(fileEntry.Extension) >= 0 Then
-                                                       Dim stop1 As Boolean = False
+                                                       Dim hasExcludedPrefix As Boolean = False
                                                        If Not SkipPrefixExcludes Then
-                                                           For Each str As String In ExcludeFilesThatBeginWith
+                                                           For Each prefix As String In ExcludeFilesThatBeginWith
                                                                ' A case-sensitive prefix test against the bare file
                                                                ' name.
-                                                               If HND.cFileName.StartsWith(str) Then
-                                                                   stop1 = True
+                                                               If findData.cFileName.StartsWith(prefix) Then
+                                                                   hasExcludedPrefix = True
                                                                    Exit For
                                                                End If
                                                            Next
                                                        End If
-                                                       If Not stop1 Then
-                                                           fileEntry.FileName = HND.cFileName
-                                                           fileEntry.LastWriteTime = Date.FromFileTime((CLng(HND.ftLastWriteTime.dwHighDateTime) << 32) Or (HND.ftLastWriteTime.dwLowDateTime))
-                                                           fileEntry.ReadOnly = ((HND.dwFileAttributes And &H1) = &H1)
-                                                           fileEntry.Hidden = ((HND.dwFileAttributes And &H2) = &H2)
-                                                           fileEntry.FileSizeInBytes = (CULng(HND.nFileSizeHigh) << 32) Or HND.nFileSizeLow
+                                                       If Not hasExcludedPrefix Then
+                                                           fileEntry.FileName = findData.cFileName
+                                                           fileEntry.LastWriteTime = Date.FromFileTime((CLng(findData.ftLastWriteTime.dwHighDateTime) << 32) Or (findData.ftLastWriteTime.dwLowDateTime))
+                                                           fileEntry.ReadOnly = ((findData.dwFileAttributes And IO.FileAttributes.ReadOnly) = IO.FileAttributes.ReadOnly)
+                                                           fileEntry.Hidden = ((findData.dwFileAttributes And IO.FileAttributes.Hidden) = IO.FileAttributes.Hidden)
+                                                           fileEntry.FileSizeInBytes = (CULng(findData.nFileSizeHigh) << 32) Or findData.nFileSizeLow
                                                            SyncLock LockObject
                                                                Me.FilesFound.Add(fileEntry)
                                                                Me.FileCount += 1
@@ -191,30 +189,30 @@ Friend NotInheritable Class DirectoryScanner
                                                    End If
                                                Else
                                                    ' if the File is a Directory
-                                                   Dim x As Boolean = False
-                                                   Dim ExcludedFolder As String = localDirectory & "\" & HND.cFileName
+                                                   Dim isExcluded As Boolean = False
+                                                   Dim subfolder As String = localDirectory & "\" & findData.cFileName
 
                                                    ' BinarySearch needs ExcludeFolders sorted. Entries
                                                    ' are matched against full paths built as parent &
                                                    ' "\" & name, so an excluded folder and everything
                                                    ' below it are never queued.
-                                                   x = Me.ExcludeFolders.BinarySearch(ExcludedFolder) >= 0
-                                                   If Not x Then
+                                                   isExcluded = Me.ExcludeFolders.BinarySearch(subfolder) >= 0
+                                                   If Not isExcluded Then
                                                        SyncLock LockObject
-                                                           Folders.Add(ExcludedFolder)
+                                                           Folders.Add(subfolder)
                                                            Me.FolderCount += 1
                                                        End SyncLock
                                                    End If
                                                End If
                                            End If
-                                       Loop While NativeMethods.FindNextFile(WorkingFileHandle, HND)
+                                       Loop While NativeMethods.FindNextFile(WorkingFileHandle, findData)
                                    Finally
                                        If WorkingFileHandle IsNot Nothing Then WorkingFileHandle.Dispose()
                                    End Try
                                Catch ex As UnauthorizedAccessException
                                End Try
                            End Sub)
-            totalEnumeration = step1
+            totalEnumeration = batchEnd
             ' Progress is reported once per batch. The percentage is always 0.
             Worker.ReportProgress(0, Me.FileCount)
         End While

@@ -56,7 +56,7 @@ Friend NotInheritable Class FolderWatcher
         If _handle <> IntPtr.Zero Then
             ' A null completion event makes this return without waiting, so a callback already
             ' running may finish afterwards.
-            Dim unregistered As Boolean = KernelSemaphore.DeleteTimerQueueTimer(IntPtr.Zero, _handle, IntPtr.Zero)
+            KernelSemaphore.DeleteTimerQueueTimer(IntPtr.Zero, _handle, IntPtr.Zero)
             _handle = IntPtr.Zero
         End If
     End Sub

@@ -84,22 +84,22 @@ End Namespace
 Namespace App
     Friend NotInheritable Class NamedSemaphore
         Inherits WaitHandle
-        Friend Sub New(ByVal initialState As Integer, ByVal maximumCount As Integer, ByVal name As String)
+        Friend Sub New(ByVal initialCount As Integer, ByVal maximumCount As Integer, ByVal name As String)
             MyBase.New()
             ' If the name already exists, the existing semaphore is opened and these counts are
             ' ignored.
-            Me.Handle = CreateSemaphore(IntPtr.Zero, initialState, maximumCount, name)
+            Me.Handle = CreateSemaphore(IntPtr.Zero, initialCount, maximumCount, name)
         End Sub
 
         Friend Function Release() As Integer
             Return Release(1)
         End Function
         Friend Function Release(ByVal releaseCount As Integer) As Integer
-            Dim returnValue As Integer = 0
+            Dim previousCount As Integer = 0
             ' Returns the count before this release: with a count of 2, releasing 1 returns 2 and
             ' leaves 3.
-            If ReleaseSemaphore(Me.Handle, releaseCount, returnValue) Then
-                Return returnValue
+            If ReleaseSemaphore(Me.Handle, releaseCount, previousCount) Then
+                Return previousCount
             Else
                 ' Raised, for example, when the count would pass its maximum; SetLastError lets
                 ' this read the native error.

@@ -39,15 +39,15 @@ Friend NotInheritable Class ShellIconHelper
             For i = 0 To subKeyNames.Length - 1
                 Dim subKeyName As String = subKeyNames(i)
                 If Not String.IsNullOrEmpty(subKeyName) Then
-                    Dim len As Integer = subKeyName.LastIndexOf(".")
+                    Dim dotIndex As Integer = subKeyName.LastIndexOf(".")
                     ' Only names whose single dot is the first character pass. ".txt" passes, but
                     ' ".tar.gz" and "txtfile" do not.
-                    If len = 0 Then
+                    If dotIndex = 0 Then
                         Using r As Microsoft.Win32.RegistryKey = root.OpenSubKey(subKeyName)
                         If Not r Is Nothing Then
                             Dim defaultString As Object = r.GetValue("")
                             If Not defaultString Is Nothing Then
-                                Dim defaultName As String = defaultString.ToString() & ""
+                                Dim defaultName As String = defaultString.ToString()
 
                                 ' The extension's default value is used as the name of a second
                                 ' key under the same root.
@@ -76,12 +76,12 @@ Friend NotInheritable Class ShellIconHelper
     End Function
     Friend Shared Function LoadIcon(file As String) As Icon
         Try
-            Dim spiltWrap = ParseIconLocation(file)
-            Dim handler = ExtractIcon(0, spiltWrap.FileName, spiltWrap.IconIndex)
+            Dim iconLocation = ParseIconLocation(file)
+            Dim iconHandle = ExtractIcon(0, iconLocation.FileName, iconLocation.IconIndex)
 
             ' The clone keeps the icon usable once the handle it was made from is destroyed.
-            Dim resultIcon = DirectCast(Icon.FromHandle(handler).Clone(), Icon)
-            DestroyIcon(handler)
+            Dim resultIcon = DirectCast(Icon.FromHandle(iconHandle).Clone(), Icon)
+            DestroyIcon(iconHandle)
             Return resultIcon
         Catch ex As Exception
             Trace.WriteLine(ex)
@@ -93,33 +93,27 @@ Friend NotInheritable Class ShellIconHelper
     ''' </summary>
     Friend Shared Function LoadIcon(file As String, getSmallIcon As Boolean) As Icon
 
-        Dim iconUInt As UInteger = 0UI
-        Dim largIcons As IntPtr()
-        Dim listLarge As IntPtr() = New IntPtr(0) {}
-        listLarge(0) = IntPtr.Zero
-        largIcons = listLarge
-        Dim smallIcons As IntPtr()
-        Dim listSmall As IntPtr() = New IntPtr(0) {}
-        listSmall(0) = IntPtr.Zero
-        smallIcons = listSmall
+        Dim extractedCount As UInteger = 0UI
+        Dim otherIcons As IntPtr() = New IntPtr(0) {}
+        Dim requestedIcons As IntPtr() = New IntPtr(0) {}
         Try
             ' Only FileName is used from the parsed location.
-            Dim file_IconIndex As ShellFileInfo = ParseIconLocation(file)
+            Dim iconLocation As ShellFileInfo = ParseIconLocation(file)
             If getSmallIcon Then
 
-                iconUInt = ExtractIconEx(file_IconIndex.FileName, 0, largIcons, smallIcons, CUInt(1))
+                extractedCount = ExtractIconEx(iconLocation.FileName, 0, otherIcons, requestedIcons, 1UI)
 
             Else
-                iconUInt = ExtractIconEx(file_IconIndex.FileName, 0, smallIcons, largIcons, CUInt(1))
+                extractedCount = ExtractIconEx(iconLocation.FileName, 0, requestedIcons, otherIcons, 1UI)
 
             End If
             ' ExtractIconEx returns the number of icons extracted, so zero means nothing was
             ' loaded.
-            If iconUInt > 0UI Then
-                If smallIcons(0) <> IntPtr.Zero Then
+            If extractedCount > 0UI Then
+                If requestedIcons(0) <> IntPtr.Zero Then
                     ' Icon.FromHandle does not own the handle. The clone keeps the returned icon
                     ' usable after the Finally block destroys the handle.
-                    Dim resultIcon As System.Drawing.Icon = DirectCast(Icon.FromHandle(smallIcons(0)).Clone(), System.Drawing.Icon)
+                    Dim resultIcon As System.Drawing.Icon = DirectCast(Icon.FromHandle(requestedIcons(0)).Clone(), System.Drawing.Icon)
                     Return resultIcon
                 End If
             End If
@@ -130,19 +124,19 @@ Friend NotInheritable Class ShellIconHelper
             Throw New Exception("getSmallIcon error", ex)
         Finally
             'release buffer
-            Dim handler As IntPtr
+            Dim iconHandle As IntPtr
             ' Both arrays are cleaned up on every path, including the early return, so no handle
             ' outlives this call.
-            For Each handler In smallIcons
-                If handler <> IntPtr.Zero Then
-                    DestroyIcon(handler)
+            For Each iconHandle In requestedIcons
+                If iconHandle <> IntPtr.Zero Then
+                    DestroyIcon(iconHandle)
                 End If
-            Next handler
-            For Each handler In largIcons
-                If handler <> IntPtr.Zero Then
-                    DestroyIcon(handler)
+            Next iconHandle
+            For Each iconHandle In otherIcons
+                If iconHandle <> IntPtr.Zero Then
+                    DestroyIcon(iconHandle)
                 End If
-            Next handler
+            Next iconHandle
         End Try
     End Function
     ''' <summary>
@@ -154,7 +148,7 @@ Friend NotInheritable Class ShellIconHelper
         If String.IsNullOrEmpty(file) Then
             Return fileAndIconIndex
         End If
-        Dim _file As String = String.Empty
+        Dim fileName As String = String.Empty
         Dim iconIndex As Integer = 0
         Dim iconStr As String = String.Empty
 
@@ -163,16 +157,16 @@ Friend NotInheritable Class ShellIconHelper
         ' With no space, or only a leading one, the whole string is the file name and the index
         ' stays 0.
         If charPos > 0 Then
-            _file = file.Substring(0, charPos)
+            fileName = file.Substring(0, charPos)
             iconStr = file.Substring(charPos + 1)
         Else
-            _file = file
+            fileName = file
         End If
         If Not String.IsNullOrEmpty(iconStr) Then
             ' Text after the last space that is not a number, such as in
             ' "C:\Program Files\app.exe", is part of the file name.
             If Not Integer.TryParse(iconStr, iconIndex) Then
-                _file = file
+                fileName = file
             End If
 
             ' Negative indices are clamped to 0.
@@ -180,7 +174,7 @@ Friend NotInheritable Class ShellIconHelper
                 iconIndex = 0
             End If
         End If
-        fileAndIconIndex.FileName = _file
+        fileAndIconIndex.FileName = fileName
         fileAndIconIndex.IconIndex = iconIndex
         Return fileAndIconIndex
     End Function

@@ -16,7 +16,7 @@ Namespace App
             Friend hIcon As System.IntPtr
             Friend iIcon As Integer
             Friend dwAttributes As Integer
-            <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=260)> _
+            <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=NativeMethods.MAX_PATH)> _
             Friend szDisplayName As String
             <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=80)> _
             Friend szTypeName As String
@@ -30,22 +30,21 @@ Namespace App
 
         'This method will return the Icon of a file
         Friend Shared Function GetFileIcon(ByVal filePath As String, ByVal useFileAttributes As Boolean) As System.Drawing.Icon
-            Dim result As IntPtr
             Dim fileInfo As New ShellFileInfo()
 
             Try
 
                 'Load file info to psfi reference
-                fileInfo.szDisplayName = New String(CChar(ChrW(0)), CInt(260))
-                fileInfo.szTypeName = New String(CChar(ChrW(0)), CInt(80))
+                fileInfo.szDisplayName = New String(ChrW(0), NativeMethods.MAX_PATH)
+                fileInfo.szTypeName = New String(ChrW(0), 80)
 
                 'check if file should not be accessed by user directly
                 If useFileAttributes Then
-                    result = SHGetFileInfo(
+                    SHGetFileInfo(
                         filePath, 0, fileInfo,
                         Marshal.SizeOf(fileInfo), SHGFI_ICON Or SHGFI_SMALLICON Or SHGFI_USEFILEATTRIBUTES)
                 Else
-                    result = SHGetFileInfo(
+                    SHGetFileInfo(
                         filePath, 0, fileInfo,
                         Marshal.SizeOf(fileInfo), SHGFI_ICON Or SHGFI_SMALLICON)
                 End If
@@ -65,12 +64,11 @@ Namespace App
             Try
                 Dim typeName As String
                 Dim fileInfo As New ShellFileInfo()
-                Dim result As IntPtr
-                fileInfo.szDisplayName = New String(CChar(ChrW(0)), CInt(260))
-                fileInfo.szTypeName = New String(CChar(ChrW(0)), CInt(80))
+                fileInfo.szDisplayName = New String(ChrW(0), NativeMethods.MAX_PATH)
+                fileInfo.szTypeName = New String(ChrW(0), 80)
                 ' &H80 is FILE_ATTRIBUTE_NORMAL. Together with SHGFI_USEFILEATTRIBUTES, the shell
                 ' treats the path as an ordinary file that does not have to exist.
-                result = SHGetFileInfo(
+                SHGetFileInfo(
                     filePath, &H80, fileInfo, Marshal.SizeOf(fileInfo),
                     SHGFI_TYPENAME Or SHGFI_USEFILEATTRIBUTES)
                 ' Keeps only the text before the first "-". The appended "-" guarantees a match:
