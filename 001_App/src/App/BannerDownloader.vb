@@ -78,7 +78,7 @@ Private Sub BackgroundLoop(ByVal sender As Object, ByVal e As System.ComponentMo
     If Directory.Exists(SaveDirectory) Then
         Directory.Delete(SaveDirectory, True)
     End If
-    Dim dir As DirectoryInfo = Directory.CreateDirectory(SaveDirectory)
+    Directory.CreateDirectory(SaveDirectory)
 
     Dim files As String() = {"Banner.xml", _
                              "Banner.jpg", _

@@ -4,15 +4,15 @@ Namespace App
         Friend Sub ApplyToOpenForms()
             ' Property names looked up on every control field; each one is set from the resources
             ' only when the control type has it as a string property.
-            Dim FormsAtArray() As String = {StringTable.ReadString(8825), StringTable.ReadString(8834), StringTable.ReadString(8849), StringTable.ReadString(8870), StringTable.ReadString(8893)}
+            Dim propertyNames() As String = {StringTable.ReadString(8825), StringTable.ReadString(8834), StringTable.ReadString(8849), StringTable.ReadString(8870), StringTable.ReadString(8893)}
             ' Only BaseForm windows are updated. Afterwards a method found by name is invoked with
             ' no arguments, only if the form declares it.
             For Each frm As Form In My.Application.OpenForms
                 If TypeOf frm Is FileScanner.BaseForm Then
-                    SubToChangeAllControlsOnForm(frm, FormsAtArray)
+                    SubToChangeAllControlsOnForm(frm, propertyNames)
                     Dim MethodToCall As System.Reflection.MethodInfo = frm.GetType().GetMethod(StringTable.ReadString(8930))
                     If MethodToCall IsNot Nothing Then
-                        Dim result As Object = MethodToCall.Invoke(frm, Nothing)
+                        MethodToCall.Invoke(frm, Nothing)
                     End If
                 End If
             Next
@@ -22,7 +22,7 @@ Namespace App
         ''' Only a Form or UserControl gets its own resource manager, because the resources are
         ''' keyed by that type.
         ''' </summary>
-        Private Sub SubToChangeAllControlsOnForm(ControlMember As Control, arrayWithFormNames() As String)
+        Private Sub SubToChangeAllControlsOnForm(ControlMember As Control, propertyNames() As String)
 
             If TypeOf ControlMember Is Form OrElse TypeOf ControlMember Is UserControl Then
                 Dim res As ComponentModel.ComponentResourceManager = New ComponentModel.ComponentResourceManager(ControlMember.GetType)
@@ -34,7 +34,7 @@ Namespace App
                     If fields(i).FieldType.IsSubclassOf(GetType(Control)) Then
                         If fields(i).FieldType.GetProperty(StringTable.ReadString(8961)) IsNot Nothing Then
                             If fields(i).GetValue(ControlMember) IsNot Nothing Then
-                                Dim a As Object = fields(i).FieldType.InvokeMember(StringTable.ReadString(8961), CType(EmbeddedData.ReadInt32(1872), Reflection.BindingFlags), Nothing, fields(i).GetValue(ControlMember), Nothing)
+                                fields(i).FieldType.InvokeMember(StringTable.ReadString(8961), CType(EmbeddedData.ReadInt32(1872), Reflection.BindingFlags), Nothing, fields(i).GetValue(ControlMember), Nothing)
                             End If
                         End If
                     End If
@@ -43,12 +43,12 @@ Namespace App
                     Try
                         ' A missing key returns Nothing and keeps the current caption; any lookup
                         ' error is swallowed so the remaining forms still update.
-                        Dim FileContents = res.GetString(StringTable.ReadString(8988))
-                        If FileContents IsNot Nothing Then ControlMember.Text = FileContents
+                        Dim caption = res.GetString(StringTable.ReadString(8988))
+                        If caption IsNot Nothing Then ControlMember.Text = caption
                     Catch ex As Exception
                     End Try
                 End If
-                Dim name3 As String = Nothing
+                Dim localizedText As String = Nothing
                 For i As Integer = 0 To fields.Length - 1
                     If fields(i).FieldType.GetProperty(StringTable.ReadString(9009), GetType(String)) IsNot Nothing Then
                         Dim FieldName As String = fields(i).Name
@@ -56,13 +56,13 @@ Namespace App
                         If FieldName.StartsWith(StringTable.ReadString(9018)) Then
                             FieldName = FieldName.Substring(EmbeddedData.ReadInt32(1888), FieldName.Length - EmbeddedData.ReadInt32(1892))
                         End If
-                        For Each PropertyName As String In arrayWithFormNames
+                        For Each PropertyName As String In propertyNames
                             If fields(i).FieldType.GetProperty(PropertyName, GetType(String)) IsNot Nothing Then
                                 ' The key joins the field name, a separator and the property name.
                                 ' A missing key leaves that property unchanged.
-                                name3 = res.GetString(FieldName & StringTable.ReadString(3963) & PropertyName)
-                                If name3 IsNot Nothing Then
-                                    fields(i).FieldType.InvokeMember(PropertyName, CType(EmbeddedData.ReadInt32(1900), Reflection.BindingFlags), Nothing, fields(i).GetValue(ControlMember), New Object() {name3})
+                                localizedText = res.GetString(FieldName & StringTable.ReadString(3963) & PropertyName)
+                                If localizedText IsNot Nothing Then
+                                    fields(i).FieldType.InvokeMember(PropertyName, CType(EmbeddedData.ReadInt32(1900), Reflection.BindingFlags), Nothing, fields(i).GetValue(ControlMember), New Object() {localizedText})
                                 End If
                             End If
                         Next
@@ -86,7 +86,7 @@ Namespace App
             ' resources.
             If ControlMember.Controls.Count > EmbeddedData.ReadInt32(1952) Then
                 For Each ctrl As Control In ControlMember.Controls
-                    SubToChangeAllControlsOnForm(ctrl, arrayWithFormNames)
+                    SubToChangeAllControlsOnForm(ctrl, propertyNames)
                 Next
             End If
 
@@ -96,8 +96,8 @@ Namespace App
         ''' The pass of ApplyToOpenForms over the controls of one form.
         ''' </summary>
         Friend Sub TranslateForm(frm As Form)
-            Dim FormsAtArray() As String = {StringTable.ReadString(8825), StringTable.ReadString(8834), StringTable.ReadString(8849), StringTable.ReadString(8870), StringTable.ReadString(8893)}
-            SubToChangeAllControlsOnForm(frm, FormsAtArray)
+            Dim propertyNames() As String = {StringTable.ReadString(8825), StringTable.ReadString(8834), StringTable.ReadString(8849), StringTable.ReadString(8870), StringTable.ReadString(8893)}
+            SubToChangeAllControlsOnForm(frm, propertyNames)
         End Sub
 
     End Module

@@ -26,7 +26,6 @@ Friend NotInheritable Class MainForm2
     Friend Shared Function LoadEmbeddedBitmap(ByVal resourceName As String) As Bitmap
 
 
-        Dim strImageAndExtension As String = String.Empty
         ' This is Nothing when no resource has this exact name. New Bitmap then throws, and the
         ' Finally block still runs.
         Dim st As Stream = Assembly.GetExecutingAssembly().GetManifestResourceStream(resourceName)
@@ -48,10 +47,8 @@ Friend NotInheritable Class MainForm2
     End Function
 
     Private Sub MainForm2_Load(sender As Object, e As EventArgs)
-        Dim labelText As String = "{0}"
-        lblFileName.Text = String.Format(labelText, _selectedPath)
-        Dim messageText As String = "{0}"
-        Me.Text = String.Format(messageText, _selectedPath)
+        lblFileName.Text = _selectedPath
+        Me.Text = _selectedPath
         ' If an image is missing, the buttons stay text-only and the dialog still opens.
         Try
             btnOK.Image = LoadEmbeddedBitmap("Check.png")
@@ -73,7 +70,7 @@ Friend NotInheritable Class MainForm2
     Public Function PickFolder(ByVal owner As System.Windows.Forms.IWin32Window) As Boolean
         ' Esc triggers CancelButton, and closing the window also gives Cancel, so only OK returns
         ' True.
-        Dim shownResult As System.Windows.Forms.DialogResult = Me.ShowDialog()
+        Me.ShowDialog()
         Return Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Function
 End Class

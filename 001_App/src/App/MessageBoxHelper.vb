@@ -6,13 +6,13 @@ Friend Module MessageBoxHelper
 
 
     Friend Sub ShowError(ByVal strMessage As String)
-        Dim dr As DialogResult = MessageBox.Show(strMessage, My.Application.Info.Title, _
-                                                 MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show(strMessage, My.Application.Info.Title, _
+                        MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
     Friend Sub ShowInfo(ByVal strMessage As String)
-        Dim dr As DialogResult = MessageBox.Show(strMessage, My.Application.Info.Title, _
-                                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show(strMessage, My.Application.Info.Title, _
+                        MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     ''' <summary>

@@ -21,7 +21,7 @@ Friend NotInheritable Class SettingsStore
         End If
     End Sub
     Public Sub Save()
-        Dim processed As Boolean = WriteData()
+        WriteData()
     End Sub
     Friend Function WriteData() As Boolean
         Dim res As Byte() = GetBytes()
@@ -47,13 +47,13 @@ Friend NotInheritable Class SettingsStore
         End If
     End Sub
     Friend Sub Flush()
-        Dim bol = WriteData()
+        WriteData()
     End Sub
     Friend Sub Initialize()
         EnsureLoaded()
     End Sub
     Friend Sub Commit()
-        Dim bol = WriteData()
+        WriteData()
     End Sub
 
     Private Function GetBytes() As Byte()
@@ -61,15 +61,15 @@ Friend NotInheritable Class SettingsStore
         ' Writes key then value alternately, and a null value is written as Nothing. Hashtable
         ' order is unspecified, so the output order can vary.
         For Each key As String In Entries.Keys
-            helper.WriteEntry(key.ToString())
-            Dim objKey = Entries.Item(key)
-            Dim skey As String
-            If Not objKey Is Nothing Then
-                skey = objKey.ToString()
+            helper.WriteEntry(key)
+            Dim value = Entries.Item(key)
+            Dim valueText As String
+            If Not value Is Nothing Then
+                valueText = value.ToString()
             Else
-                skey = Nothing
+                valueText = Nothing
             End If
-            helper.WriteEntry(skey)
+            helper.WriteEntry(valueText)
         Next key
 
 
@@ -114,7 +114,7 @@ Friend NotInheritable Class SettingsStore
             If findChar = -1 Then
                 Dim lastStr As String = text.Substring(i, text.Length - i)
                 lastStr = PathUtil.TrimLast(lastStr)
-                Dim one As Integer = arr.Add(lastStr)
+                arr.Add(lastStr)
                 Exit While
             Else
                 If findChar > 3 Then
@@ -127,7 +127,7 @@ Friend NotInheritable Class SettingsStore
                 End If
                 If findChar = start Then
                     ' Two adjacent separators yield a Nothing field.
-                    Dim j As Integer = arr.Add(Nothing)
+                    arr.Add(Nothing)
                 Else
                     Dim tmpStr As String = text.Substring(start, findChar - start)
                     tmpStr = PathUtil.TrimLast(tmpStr)
@@ -140,7 +140,7 @@ Friend NotInheritable Class SettingsStore
                         tmpStr = ChrW(&H3B5)
                     End If
 
-                    Dim j As Integer = arr.Add(tmpStr)
+                    arr.Add(tmpStr)
 
                 End If
                 i = findChar + 3

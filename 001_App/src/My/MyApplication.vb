@@ -36,7 +36,7 @@ Namespace My
                 ' No saved language: try an exact culture match first, then a match on the
                 ' two-letter language code, then a default culture.
                 Dim languageList As Languages = New Languages()
-                Dim loaded As Boolean = languageList.Load(EmbeddedData.ReadInt32(8) <> 0)
+                languageList.Load(EmbeddedData.ReadInt32(8) <> 0)
                 For Each item As Language In languageList.Items
                     If String.Compare(item.NameCulture, My.Application.UICulture.Name, EmbeddedData.ReadInt32(12) <> 0) = EmbeddedData.ReadInt32(16) Then
                         My.Settings.Language = item.NameCulture
