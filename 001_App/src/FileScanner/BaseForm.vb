@@ -49,9 +49,7 @@ Public Class BaseForm
 
             ' Entries are keyed by form name. A form with no matching setting raises
             ' SettingsPropertyNotFoundException, which is ignored, so its bounds are not kept.
-            Dim formSizeSettings As FormSizeSettings = FormSizeSettings.Default
-            Dim propName As String = Me.Name
-            formSizeSettings(propName) = New Rectangle(rect.X, rect.Y, rect.Width, rect.Height)
+            FormSizeSettings.Default(Me.Name) = rect
             FormSizeSettings.Default.Save()
         Catch ex As SettingsPropertyNotFoundException
         Catch ex As Exception

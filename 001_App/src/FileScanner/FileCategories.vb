@@ -33,7 +33,7 @@ Public Class FileCategories
         End Get
     End Property
 
-    Protected Friend ReadOnly Property GetExtensions(Optional forceReload As Boolean = False) As List(Of FileExtension)
+    Protected Friend ReadOnly Property AllExtensions(Optional forceReload As Boolean = False) As List(Of FileExtension)
         Get
             ' The list is built once and cached. Later changes to Items show up only when
             ' forceReload is True.

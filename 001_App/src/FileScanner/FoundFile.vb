@@ -23,7 +23,7 @@ Public Class FoundFile
         Get
             If _fileSizeInKiloBytes = 0 Then
                 ' Rounds to nearest with ties to even: 1536 bytes gives 2, 2560 gives 2.
-                _fileSizeInKiloBytes = CInt(CInt(Me.FileSizeInBytes / 1024))
+                _fileSizeInKiloBytes = CInt(Me.FileSizeInBytes / 1024)
             End If
 
             Return _fileSizeInKiloBytes

@@ -74,7 +74,7 @@ Friend NotInheritable Class GlobalHotkeySettingsForm
 
 			.Key = NewKeyValue
 
-			Dim Success As Boolean = .Unregister()
+			.Unregister()
 			' The clear case skips Register and saves with every modifier off; the old hotkey was
 			' already unregistered above.
 			If NewKeyValue = Keys.Tab Then

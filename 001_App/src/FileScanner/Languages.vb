@@ -39,11 +39,11 @@ Namespace FileScanner
         Private Function LoadOneLanguage(LanguageCode As String) As Boolean
             ' An unrecognized culture name makes this constructor throw, so the failure reaches
             ' the caller of Load.
-            Dim cultureinfo1 = New Globalization.CultureInfo(LanguageCode, App.EmbeddedData.ReadInt32(1820) <> 0)
-            If cultureinfo1 IsNot Nothing Then
+            Dim culture = New Globalization.CultureInfo(LanguageCode, App.EmbeddedData.ReadInt32(1820) <> 0)
+            If culture IsNot Nothing Then
                 Dim LanguageToPutInListOfItems = New Language
                 With LanguageToPutInListOfItems
-                    .SetLanguageCultureAndIdText(cultureinfo1)
+                    .SetLanguageCultureAndIdText(culture)
                 End With
                 Me.Items.Add(LanguageToPutInListOfItems)
             Else

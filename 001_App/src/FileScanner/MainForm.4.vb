@@ -216,14 +216,14 @@ Partial Friend NotInheritable Class MainForm
             Scanner.ExcludeFolders.Add(folderToExclude.FolderName)
         Next
 
-        selectedExtension = AppState.FileCategories.GetExtensions(False).Find(New Predicate(Of FileExtension)(AddressOf IsExtensionMatch))
+        selectedExtension = AppState.FileCategories.AllExtensions(False).Find(New Predicate(Of FileExtension)(AddressOf IsExtensionMatch))
 
         ' The filter is left empty only when the matched extension is named "All"
-        ' (case-insensitive). Otherwise every extension from GetExtensions(False) is added in
+        ' (case-insensitive). Otherwise every extension from AllExtensions(False) is added in
         ' lower case.
         If selectedExtension IsNot Nothing AndAlso String.Compare(selectedExtension.Extension, "All", True) = 0 Then
         Else
-            For Each extension As FileExtension In AppState.FileCategories.GetExtensions(False)
+            For Each extension As FileExtension In AppState.FileCategories.AllExtensions(False)
                 Scanner.FileExtensions.Add(extension.Extension.ToLower())
             Next
         End If
