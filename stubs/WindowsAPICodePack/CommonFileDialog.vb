@@ -1,6 +1,6 @@
 ' Stand-in for the Windows API Code Pack dialogs (Microsoft.WindowsAPICodePack.Dialogs), which no
-' registry reached here serves. Only the members that FileScanner/MainForm.7.vb uses; the dialog
-' is shown with the Windows Forms folder and file dialogs.
+' registry reached here serves. Only the members that FileScanner/MainForm.BannerAndFolders.vb
+' uses; the dialog is shown with the Windows Forms folder and file dialogs.
 Namespace Microsoft.WindowsAPICodePack.Dialogs
 
     ''' <summary>
