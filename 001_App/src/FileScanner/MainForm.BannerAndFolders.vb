@@ -114,7 +114,7 @@ Namespace FileScanner
                 If Uri.TryCreate(BannerUrl, UriKind.Absolute, target) AndAlso (target.Scheme = Uri.UriSchemeHttp OrElse target.Scheme = Uri.UriSchemeHttps) Then
                     ' On .NET Framework, Process.Start with a URL uses shell execute and opens the
                     ' default browser.
-                    Dim m As Process = Process.Start(BannerUrl)
+                    Process.Start(BannerUrl)
                 End If
             End If
         End Sub
@@ -123,12 +123,12 @@ Namespace FileScanner
         ''' VB rewires this Handles clause whenever BannerDownload is reassigned, so a downloader
         ''' created in EnsureBannerLoaded raises here without AddHandler.
         ''' </summary>
-        Private Sub SetBannerEnabled(ByVal success As Boolean) Handles BannerDownload.DownloadCompleted
+        Private Sub BannerDownload_DownloadCompleted(ByVal success As Boolean) Handles BannerDownload.DownloadCompleted
             UpdateBanner(EmbeddedData.ReadInt32(5796) <> 0)
             IsBannerLoaded = EmbeddedData.ReadInt32(5800) <> 0
         End Sub
 
-        Private Sub OnBrowseFoldersClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub AddFolderButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim FilePath As String = String.Empty
             If CommonFileDialog.IsPlatformSupported Then
                 Dim FileDialog As CommonOpenFileDialog = New CommonOpenFileDialog()
@@ -154,7 +154,7 @@ Namespace FileScanner
             End If
         End Sub
 
-        Private Sub OnFoldersGridDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub DeleteFolderButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim rc As Integer = FoldersToScanGridView.FocusedRowHandle
             ' The grid gives group rows and the no-row state negative handles, so the handle is
             ' checked before a cell is read.
@@ -166,7 +166,7 @@ Namespace FileScanner
             End If
         End Sub
 
-        Private Sub OnBrowseFilesClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub AddFolderToExcludeButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim FilePath As String = String.Empty
             If CommonFileDialog.IsPlatformSupported Then
                 Dim FileDialog As CommonOpenFileDialog = New CommonOpenFileDialog()
@@ -192,7 +192,7 @@ Namespace FileScanner
             End If
         End Sub
 
-        Private Sub OnFilesGridDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub DeleteFolderToExcludeButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim rc As Integer = FilesView.FocusedRowHandle
             If rc >= EmbeddedData.ReadInt32(5860) Then
                 Dim FilePath As String = CStr(FilesView.GetRowCellValue(rc, FilePathColumn))
@@ -204,15 +204,13 @@ Namespace FileScanner
 
         Public Sub AddScanFolder(ByVal folderName As String)
             If Len(folderName) > EmbeddedData.ReadInt32(5868) Then
-                Dim FoldersToScan As List(Of FolderToScan) = AppState.FoldersToScan.Items
-
                 ' No duplicate check is made, so picking the same folder twice lists it twice.
                 Dim item As FolderToScan = New FolderToScan()
                 item.FolderName = folderName
-                FoldersToScan.Add(item)
+                AppState.FoldersToScan.Items.Add(item)
                 ' The list is saved at once, so the change persists even if the window closes
                 ' before another save.
-                Dim result As Boolean = AppState.FoldersToScan.Save()
+                AppState.FoldersToScan.Save()
                 RefreshGrids(EmbeddedData.ReadInt32(5872) <> 0)
             End If
         End Sub
@@ -220,14 +218,14 @@ Namespace FileScanner
         Public Sub AddFolder(ByVal folderName As String)
             ' Despite its name, this removes the first folder whose name matches exactly;
             ' duplicates stay in the list.
-            Dim removed As Boolean = AppState.FoldersToScan.Items.Remove(AppState.FoldersToScan.Items.Find(Function(fs) fs.FolderName = folderName))
-            Dim result As Boolean = AppState.FoldersToScan.Save()
+            AppState.FoldersToScan.Items.Remove(AppState.FoldersToScan.Items.Find(Function(fs) fs.FolderName = folderName))
+            AppState.FoldersToScan.Save()
             RefreshGrids(EmbeddedData.ReadInt32(5876) <> 0)
         End Sub
 
         Public Sub RefreshGrids(ByVal reload As Boolean)
             ' Load runs first so the lists are current before they are bound.
-            Dim changed As Boolean = AppState.FoldersToScan.Load(reload)
+            AppState.FoldersToScan.Load(reload)
             If FoldersGrid.DataSource Is Nothing Then
                 FoldersGrid.DataSource = AppState.FoldersToScan.Items
             End If

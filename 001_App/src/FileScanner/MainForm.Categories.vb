@@ -12,10 +12,9 @@ Namespace FileScanner
             ' Len treats Nothing as zero, so a missing path is handled like one that is too short
             ' and is ignored.
             If Len(folderPath) > EmbeddedData.ReadInt32(5880) Then
-                Dim folders As List(Of FolderToScan) = AppState.FoldersToScan.Items
                 Dim folder As New FolderToScan()
                 folder.FolderName = folderPath
-                folders.Add(folder)
+                AppState.FoldersToScan.Items.Add(folder)
                 AppState.FoldersToScan.Save()
                 RefreshGrids(EmbeddedData.ReadInt32(5884) <> 0)
             End If
@@ -31,50 +30,50 @@ Namespace FileScanner
             RefreshGrids(EmbeddedData.ReadInt32(5888) <> 0)
         End Sub
 
-        Private Sub OnFocusedRowChanged(ByVal sender As Object, ByVal e As FocusedRowChangedEventArgs)
+        Private Sub FileCategoriesGridView_FocusedRowChanged(ByVal sender As Object, ByVal e As FocusedRowChangedEventArgs)
             If e.FocusedRowHandle >= EmbeddedData.ReadInt32(5892) Then
-                RefreshResults2()
+                RefreshCategoryExtensionsGrid()
             End If
         End Sub
 
-        Private Sub OnBrowseClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub AddFileCategoryButton_Click(ByVal sender As Object, ByVal e As EventArgs)
             Dim categoryName As String = InputBox(My.Resources.NewCategoryPrompt, My.Resources.NewCategoryTitle, "", EmbeddedData.ReadInt32(5896), EmbeddedData.ReadInt32(5900))
             If Len(categoryName) > EmbeddedData.ReadInt32(5904) Then
                 AddFileCategory(categoryName)
             End If
         End Sub
 
-        Private Sub OnFilesRowChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub DeleteFileCategoryButton_Click(ByVal sender As Object, ByVal e As EventArgs)
             Dim rowHandle As Integer = FileCategoriesGridView.FocusedRowHandle
             If rowHandle >= EmbeddedData.ReadInt32(5908) Then
                 Dim categoryId As Integer = CInt(FileCategoriesGridView.GetRowCellValue(rowHandle, IdColumn))
                 If categoryId > EmbeddedData.ReadInt32(5912) Then
-                    SelectCategory(categoryId)
+                    DeleteFileCategory(categoryId)
                 End If
             End If
         End Sub
 
-        Private Sub OnScanClick(ByVal sender As Object, ByVal e As EventArgs)
-            ScanFiles()
+        Private Sub ResetFileCategoriesToDefaultButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+            ResetFileCategoriesToDefault()
         End Sub
 
-        Private Sub OnFilterChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub AddExtensionButton_Click(ByVal sender As Object, ByVal e As EventArgs)
             ' Text in the custom extension box takes priority. The selected extensions are added
             ' only when it is empty.
             If Len(CustomExtensionTextEdit.Text) > EmbeddedData.ReadInt32(5916) Then
-                ApplySearch()
+                AddCustomExtension()
             Else
                 AddSelectedExtensions()
             End If
         End Sub
 
-        Private Sub OnFoldersReload(ByVal sender As Object, ByVal e As EventArgs)
-            AddCheckedCategories()
+        Private Sub RemoveExtensionButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+            RemoveSelectedExtensions()
         End Sub
 
-        Private Sub OnSearchKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Private Sub CustomExtensionTextEdit_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
             If CInt(e.KeyCode) = EmbeddedData.ReadInt32(5920) Then
-                ApplySearch()
+                AddCustomExtension()
             End If
         End Sub
 
@@ -83,7 +82,7 @@ Namespace FileScanner
             AvailableExtensionsFilterTextEdit.Focus()
         End Sub
 
-        Private Sub OnSearchTextChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub AvailableExtensionsFilterTextEdit_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
             ShowFilePreview(AvailableExtensionsFilterTextEdit.Text)
         End Sub
 
@@ -91,7 +90,7 @@ Namespace FileScanner
             ScanCheckButton.Checked = (If(ScanCheckButton.Checked, 1, 0) = EmbeddedData.ReadInt32(5924))
         End Sub
 
-        Private Sub OnPreviewEnter(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub AvailableExtensionsGridControl_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
             ' This acts only when the mouse is over a data row, so clicks on headers or empty
             ' space are ignored.
             If Not AvailableExtensionsGridView.CalcHitInfo(TryCast(sender, Control).PointToClient(Control.MousePosition)).InRow Then
@@ -100,14 +99,14 @@ Namespace FileScanner
             AddSelectedExtensions()
         End Sub
 
-        Private Sub OnFoldersEnter(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub FileCategoryExtensionsGridControl_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
             If Not FileCategoryExtensionsGridView.CalcHitInfo(TryCast(sender, Control).PointToClient(Control.MousePosition)).InRow Then
                 Exit Sub
             End If
-            AddCheckedCategories()
+            RemoveSelectedExtensions()
         End Sub
 
-        Private Sub OnFoldersKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Private Sub AvailableExtensionsFilterTextEdit_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
             If CInt(e.KeyCode) = EmbeddedData.ReadInt32(5928) Then
                 AddSelectedExtensions()
                 ' The filter text is selected after adding, so the next keystrokes replace it.
@@ -115,7 +114,7 @@ Namespace FileScanner
             End If
         End Sub
 
-        Private Sub RefreshFilesView(ByVal reload As Boolean, Optional ByVal categoryId As Integer = 0)
+        Private Sub RefreshFileCategoriesGrid(ByVal reload As Boolean, Optional ByVal categoryId As Integer = 0)
             AppState.FileCategories.Load(reload)
             ' The grid is rebound only on first use or on a reload. Otherwise the existing binding
             ' is kept and only its data is refreshed.
@@ -142,7 +141,7 @@ Namespace FileScanner
             Else
                 FileCategoriesGridView.FocusedRowHandle = EmbeddedData.ReadInt32(5956)
             End If
-            RefreshResults2()
+            RefreshCategoryExtensionsGrid()
         End Sub
 
         Private Sub AddFileCategory(ByVal categoryName As String)
@@ -159,7 +158,7 @@ Namespace FileScanner
                 AppState.FileCategories.Items.Add(category)
                 AppState.FileCategories.Save()
                 ' The new category's Id is passed so the refreshed grid can focus its row.
-                RefreshFilesView(EmbeddedData.ReadInt32(5964) <> 0, category.Id)
+                RefreshFileCategoriesGrid(EmbeddedData.ReadInt32(5964) <> 0, category.Id)
                 InitializeCategories()
             End If
         End Sub
@@ -168,18 +167,18 @@ Namespace FileScanner
         ''' Removes the category whose code matches, saves the list, then rebuilds the grid and the
         ''' category setup.
         ''' </summary>
-        Private Sub SelectCategory(ByVal categoryCode As Integer)
+        Private Sub DeleteFileCategory(ByVal categoryCode As Integer)
             Dim filter As New CategoryCodeFilter()
             filter.CategoryCode = categoryCode
             ' When no category has this code, Find returns Nothing and Remove leaves the list
             ' unchanged. The list is still saved and the view rebuilt.
             AppState.FileCategories.Items.Remove(AppState.FileCategories.Items.Find(AddressOf filter.MatchesCategoryCode))
             AppState.FileCategories.Save()
-            RefreshFilesView(EmbeddedData.ReadInt32(5968) <> 0, EmbeddedData.ReadInt32(5972))
+            RefreshFileCategoriesGrid(EmbeddedData.ReadInt32(5968) <> 0, EmbeddedData.ReadInt32(5972))
             InitializeCategories()
         End Sub
 
-        Private Sub ScanFiles()
+        Private Sub ResetFileCategoriesToDefault()
             If MessageBoxHelper.AskYesNo(My.Resources.ResetCategoriesQuestion) Then
                 ' When there is no category file, the reset does nothing, not even a view refresh.
                 If File.Exists(AppState.FileCategories.FileName) Then
@@ -196,7 +195,7 @@ Namespace FileScanner
                     ' is left in place and nothing is refreshed.
                     File.Copy(AppState.FileCategories.FileName, backupPath, EmbeddedData.ReadInt32(5976) <> 0)
                     File.Delete(AppState.FileCategories.FileName)
-                    RefreshFilesView(EmbeddedData.ReadInt32(5980) <> 0, EmbeddedData.ReadInt32(5984))
+                    RefreshFileCategoriesGrid(EmbeddedData.ReadInt32(5980) <> 0, EmbeddedData.ReadInt32(5984))
                     InitializeCategories()
                 End If
             End If

@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class MainForm
         '
         'BottomPanel: the buttons below the tabs. Docked controls are laid out from the last added
         'to the first, so ScanButton ends up leftmost and MinimizeButton rightmost. AboutButton is
-        'not docked: UpdateStatusButton keeps it left of BrowseButton.
+        'not docked: BrowseButton_LocationChanged keeps it left of BrowseButton.
         '
         Me.BottomPanel.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BottomPanel.Height = 32
@@ -335,51 +335,51 @@ Partial Friend NotInheritable Class MainForm
         '
         'Event wiring
         '
-        AddHandler Me.LoadCompleted, AddressOf Me.ApplyScanOptions
-        AddHandler Me.FormClosing, AddressOf Me.OnFormClosing
-        AddHandler Me.IntervalTimer.Tick, AddressOf Me.OnRefreshRequested
+        AddHandler Me.LoadCompleted, AddressOf Me.MainForm_LoadCompleted
+        AddHandler Me.FormClosing, AddressOf Me.MainForm_FormClosing
+        AddHandler Me.IntervalTimer.Tick, AddressOf Me.IntervalTimer_Tick
         AddHandler Me.MainTabControl.SelectedPageChanged, AddressOf Me.OnTabPageChanged
-        AddHandler Me.ScanButton.Click, AddressOf Me.OnRefreshState
-        AddHandler Me.OpenFileButton.Click, AddressOf Me.OnFilterTextChanged
-        AddHandler Me.OpenFileMenuItem.Click, AddressOf Me.OnActivatedRefresh
-        AddHandler Me.OpenFolderButton.Click, AddressOf Me.OnScanFolderClicked
-        AddHandler Me.OpenFolderMenuItem.Click, AddressOf Me.OnShownRefresh
-        AddHandler Me.MinimizeButton.Click, AddressOf Me.OnWindowStateChanged
-        AddHandler Me.BrowseButton.LocationChanged, AddressOf Me.UpdateStatusButton
+        AddHandler Me.ScanButton.Click, AddressOf Me.ScanButton_Click
+        AddHandler Me.OpenFileButton.Click, AddressOf Me.OpenFileButton_Click
+        AddHandler Me.OpenFileMenuItem.Click, AddressOf Me.OpenFileMenuItem_Click
+        AddHandler Me.OpenFolderButton.Click, AddressOf Me.OpenFolderButton_Click
+        AddHandler Me.OpenFolderMenuItem.Click, AddressOf Me.OpenFolderMenuItem_Click
+        AddHandler Me.MinimizeButton.Click, AddressOf Me.MinimizeButton_Click
+        AddHandler Me.BrowseButton.LocationChanged, AddressOf Me.BrowseButton_LocationChanged
         AddHandler Me.AboutButton.Click, AddressOf Me.AboutButton_Click
-        AddHandler Me.ScanCheckButton.CheckedChanged, AddressOf Me.OnSaveAndExport
-        AddHandler Me.ShowPathNameCheckEdit.CheckedChanged, AddressOf Me.OnExportRequested
+        AddHandler Me.ScanCheckButton.CheckedChanged, AddressOf Me.ScanCheckButton_CheckedChanged
+        AddHandler Me.ShowPathNameCheckEdit.CheckedChanged, AddressOf Me.ShowPathNameCheckEdit_CheckedChanged
         AddHandler Me.BannerPicture.Click, AddressOf Me.OnBannerClicked
-        AddHandler Me.FilterTextEdit.TextChanged, AddressOf Me.OnResetFilter
+        AddHandler Me.FilterTextEdit.TextChanged, AddressOf Me.FilterTextEdit_TextChanged
         AddHandler Me.FoundFilesClearFilterButton.Click, AddressOf Me.OnClearSearchText
         AddHandler Me.DateRangeRadio.SelectedIndexChanged, AddressOf Me.OnDateRangeChanged
-        AddHandler Me.PeriodFromDateEdit.EditValueChanged, AddressOf Me.OnDeactivate
-        AddHandler Me.EndDate.EditValueChanged, AddressOf Me.OnDeactivate
-        AddHandler Me.CategoryGroup.SelectedIndexChanged, AddressOf Me.OnToolbarRefresh
-        AddHandler Me.FoundFilesGridControl.DoubleClick, AddressOf Me.OnVisibleChanged
-        AddHandler Me.FileGridView.FocusedRowChanged, AddressOf Me.OnFocusedRowChanged2
+        AddHandler Me.PeriodFromDateEdit.EditValueChanged, AddressOf Me.PeriodDateEdit_EditValueChanged
+        AddHandler Me.EndDate.EditValueChanged, AddressOf Me.PeriodDateEdit_EditValueChanged
+        AddHandler Me.CategoryGroup.SelectedIndexChanged, AddressOf Me.CategoryGroup_SelectedIndexChanged
+        AddHandler Me.FoundFilesGridControl.DoubleClick, AddressOf Me.FoundFilesGridControl_DoubleClick
+        AddHandler Me.FileGridView.FocusedRowChanged, AddressOf Me.FileGridView_FocusedRowChanged
         AddHandler Me.FileGridView.CustomUnboundColumnData, AddressOf Me.OnCustomColumnData
-        AddHandler Me.LaunchOnWindowsStartupCheckEdit.CheckedChanged, AddressOf Me.OptionCheckedChanged
+        AddHandler Me.LaunchOnWindowsStartupCheckEdit.CheckedChanged, AddressOf Me.LaunchOnWindowsStartupCheckEdit_CheckedChanged
         AddHandler Me.IncludeSubfoldersCheck.CheckedChanged, AddressOf Me.IncludeSubfolders_CheckedChanged
         AddHandler Me.AppearanceComboBoxEdit.SelectedIndexChanged, AddressOf Me.SkinComboBox_SelectedIndexChanged
         AddHandler Me.LanguageLookUp.EditValueChanged, AddressOf Me.LanguageLookUp_EditValueChanged
         AddHandler Me.CustomizeGlobalHotkeyButton.Click, AddressOf Me.OpenHotKeySettings
-        AddHandler Me.AddFolderButton.Click, AddressOf Me.OnBrowseFoldersClick
-        AddHandler Me.DeleteFolderButton.Click, AddressOf Me.OnFoldersGridDoubleClick
-        AddHandler Me.AddFolderToExcludeButton.Click, AddressOf Me.OnBrowseFilesClick
-        AddHandler Me.DeleteFolderToExcludeButton.Click, AddressOf Me.OnFilesGridDoubleClick
-        AddHandler Me.FileCategoriesGridView.FocusedRowChanged, AddressOf Me.OnFocusedRowChanged
-        AddHandler Me.AddFileCategoryButton.Click, AddressOf Me.OnBrowseClick
-        AddHandler Me.DeleteFileCategoryButton.Click, AddressOf Me.OnFilesRowChanged
-        AddHandler Me.ResetFileCategoriesToDefaultButton.Click, AddressOf Me.OnScanClick
-        AddHandler Me.FileCategoryExtensionsGridControl.DoubleClick, AddressOf Me.OnFoldersEnter
-        AddHandler Me.RemoveExtensionButton.Click, AddressOf Me.OnFoldersReload
-        AddHandler Me.CustomExtensionTextEdit.KeyDown, AddressOf Me.OnSearchKeyDown
-        AddHandler Me.AddExtensionButton.Click, AddressOf Me.OnFilterChanged
-        AddHandler Me.AvailableExtensionsFilterTextEdit.TextChanged, AddressOf Me.OnSearchTextChanged
-        AddHandler Me.AvailableExtensionsFilterTextEdit.KeyDown, AddressOf Me.OnFoldersKeyDown
+        AddHandler Me.AddFolderButton.Click, AddressOf Me.AddFolderButton_Click
+        AddHandler Me.DeleteFolderButton.Click, AddressOf Me.DeleteFolderButton_Click
+        AddHandler Me.AddFolderToExcludeButton.Click, AddressOf Me.AddFolderToExcludeButton_Click
+        AddHandler Me.DeleteFolderToExcludeButton.Click, AddressOf Me.DeleteFolderToExcludeButton_Click
+        AddHandler Me.FileCategoriesGridView.FocusedRowChanged, AddressOf Me.FileCategoriesGridView_FocusedRowChanged
+        AddHandler Me.AddFileCategoryButton.Click, AddressOf Me.AddFileCategoryButton_Click
+        AddHandler Me.DeleteFileCategoryButton.Click, AddressOf Me.DeleteFileCategoryButton_Click
+        AddHandler Me.ResetFileCategoriesToDefaultButton.Click, AddressOf Me.ResetFileCategoriesToDefaultButton_Click
+        AddHandler Me.FileCategoryExtensionsGridControl.DoubleClick, AddressOf Me.FileCategoryExtensionsGridControl_DoubleClick
+        AddHandler Me.RemoveExtensionButton.Click, AddressOf Me.RemoveExtensionButton_Click
+        AddHandler Me.CustomExtensionTextEdit.KeyDown, AddressOf Me.CustomExtensionTextEdit_KeyDown
+        AddHandler Me.AddExtensionButton.Click, AddressOf Me.AddExtensionButton_Click
+        AddHandler Me.AvailableExtensionsFilterTextEdit.TextChanged, AddressOf Me.AvailableExtensionsFilterTextEdit_TextChanged
+        AddHandler Me.AvailableExtensionsFilterTextEdit.KeyDown, AddressOf Me.AvailableExtensionsFilterTextEdit_KeyDown
         AddHandler Me.AvailableExtensionsClearFilterButton.Click, AddressOf Me.OnClearSearchClick
-        AddHandler Me.AvailableExtensionsGridControl.DoubleClick, AddressOf Me.OnPreviewEnter
+        AddHandler Me.AvailableExtensionsGridControl.DoubleClick, AddressOf Me.AvailableExtensionsGridControl_DoubleClick
         Me.ResumeLayout(False)
 
     End Sub

@@ -4,7 +4,7 @@ Namespace FileScanner
 Partial Friend NotInheritable Class MainForm
     Inherits BaseForm
 
-    Private Sub ApplyScanOptions()
+    Private Sub MainForm_LoadCompleted()
         ' The categories must be loaded before they are initialized, and the grids refreshed
         ' before the scan fills them.
         AppState.FileCategories.Load(EmbeddedData.ReadInt32(5196) <> 0)
@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class MainForm
         End If
 
     End Sub
-    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
 
         AppState.HotKey.Unregister()
 
@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class MainForm
                 Me.LoadSkinNames()
                 Me.GlobalHotKeyTextEdit.Text = AppState.HotKey.DisplayText
                 Me.RefreshGrids(EmbeddedData.ReadInt32(5236) <> 0)
-                Me.RefreshFilesView(EmbeddedData.ReadInt32(5240) <> 0, EmbeddedData.ReadInt32(5244))
+                Me.RefreshFileCategoriesGrid(EmbeddedData.ReadInt32(5240) <> 0, EmbeddedData.ReadInt32(5244))
 
                 AppState.FileExtensions.Load(EmbeddedData.ReadInt32(5248) <> 0)
                 ' The grid is bound only on the first visit. Later visits reload the extensions,
@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class MainForm
 
         ElseIf pageName = Me.InfoTabPage.Name Then
 
-            Me.LoadPreview()
+            Me.LoadInfoPage()
 
         End If
 
@@ -88,11 +88,11 @@ Partial Friend NotInheritable Class MainForm
         App.FormLocalizer.TranslateForm(Me)
 
     End Sub
-    Private Sub OnRefreshRequested(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub IntervalTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ' Nothing is done while a scan runs. Otherwise the timer state is set before the banner is
         ' checked or loaded.
-        If Me.HasScanned Then Exit Sub
+        If Me.IsScanRunning Then Exit Sub
 
         If Me.IsBannerLoaded Then
             Me.IntervalTimer.Enabled = EmbeddedData.ReadInt32(5268) <> 0
@@ -113,31 +113,31 @@ Partial Friend NotInheritable Class MainForm
         ' above, and the filter still runs.
         Select Case CInt(Me.DateRangeRadio.EditValue)
 
-            Case 0
+            Case DateRange.All
 
                 Me.PeriodFromDateEdit.EditValue = Nothing
                 Me.EndDate.EditValue = Nothing
                 Me.FilterTextEdit.Focus()
 
-            Case 1
+            Case DateRange.Today
 
                 Me.PeriodFromDateEdit.EditValue = Date.Today
                 Me.EndDate.EditValue = Date.Today
                 Me.FilterTextEdit.Focus()
 
-            Case 2
+            Case DateRange.Week
 
                 Me.PeriodFromDateEdit.EditValue = Date.Today.AddDays(EmbeddedData.ReadDouble(5284))
                 Me.EndDate.EditValue = Date.Today
                 Me.FilterTextEdit.Focus()
 
-            Case 3
+            Case DateRange.Month
 
                 Me.PeriodFromDateEdit.EditValue = Date.Today.AddMonths(EmbeddedData.ReadInt32(5292))
                 Me.EndDate.EditValue = Date.Today
                 Me.FilterTextEdit.Focus()
 
-            Case 4
+            Case DateRange.ThreeMonth
 
                 Me.PeriodFromDateEdit.EditValue = Date.Today.AddMonths(EmbeddedData.ReadInt32(5296))
                 Me.EndDate.EditValue = Date.Today
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class MainForm
 
             ' The custom range keeps whatever dates are already entered and moves focus to the
             ' start date instead of the search box.
-            Case 5
+            Case DateRange.Period
 
                 Me.PeriodFromDateEdit.Enabled = EmbeddedData.ReadInt32(5300) <> 0
                 Me.EndDate.Enabled = EmbeddedData.ReadInt32(5304) <> 0
@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class MainForm
         Me.ApplyFilter()
 
     End Sub
-    Private Sub OnResetFilter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FilterTextEdit_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ' Pending window messages run here before filtering, so other handlers may run before this
         ' one finishes.
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterTextEdit.Focus()
 
     End Sub
-    Private Sub OnRefreshState(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ScanButton_Click(ByVal sender As Object, ByVal e As EventArgs)
         Me.ScanFolders()
         Me.FilterTextEdit.Focus()
     End Sub
@@ -182,30 +182,30 @@ Partial Friend NotInheritable Class MainForm
         Me.PerformLayout()
 
     End Sub
-    Private Sub OnWindowStateChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MinimizeButton_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         Me.WindowState = CType(EmbeddedData.ReadInt32(5308), FormWindowState)
 
     End Sub
 
-    Private Sub OnActivatedRefresh(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenFileMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         Me.OpenSelectedFiles()
 
         Me.FilterTextEdit.Focus()
 
     End Sub
-    Private Sub OnShownRefresh(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenFolderMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         Me.OpenFirstFile()
 
         Me.FilterTextEdit.Focus()
 
     End Sub
-    Private Sub OnDeactivate(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PeriodDateEdit_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs)
         Me.ApplyFilter()
     End Sub
-    Private Sub OnToolbarRefresh(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CategoryGroup_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
 
         Me.ApplyFilter()
 
@@ -219,14 +219,14 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnVisibleChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub FoundFilesGridControl_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
         ' Files open only when the pointer is over a grid row. The sender must be a Control, or
         ' TryCast returns Nothing and this line throws.
         If Not Me.FileGridView.CalcHitInfo(TryCast(sender, Control).PointToClient(Control.MousePosition)).InRow Then Exit Sub
         Me.OpenSelectedFiles()
     End Sub
 
-    Private Sub OnFocusedRowChanged2(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs)
+    Private Sub FileGridView_FocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs)
         ' The preview follows row focus only for handles at or above this value, and only while
         ' auto preview is checked.
         If e.FocusedRowHandle >= EmbeddedData.ReadInt32(5312) Then
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnExportRequested(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowPathNameCheckEdit_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
 
         ' The setting is persisted right away, before the column visibility changes.
         My.Settings.ShowPathName = Me.ShowPathNameCheckEdit.Checked
@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class MainForm
         Me.FilterTextEdit.Focus()
 
     End Sub
-    Private Sub OnSaveAndExport(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ScanCheckButton_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
 
         My.Settings.AutoPreview = Me.ScanCheckButton.Checked
         My.Settings.Save()

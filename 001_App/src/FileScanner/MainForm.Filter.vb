@@ -51,12 +51,12 @@ Partial Friend NotInheritable Class MainForm
         End Select
 
         'The selected file category limits the grid to that category's extensions.
-        Dim selectedCategoryIndex As Integer = CInt(CategoryGroup.EditValue)
-        If selectedCategoryIndex > EmbeddedData.ReadInt32(5624) Then
-            Dim categoriesLoaded As Boolean = AppState.FileCategories.Load(EmbeddedData.ReadInt32(5628) <> 0)
+        Dim selectedCategoryId As Integer = CInt(CategoryGroup.EditValue)
+        If selectedCategoryId > EmbeddedData.ReadInt32(5624) Then
+            AppState.FileCategories.Load(EmbeddedData.ReadInt32(5628) <> 0)
             ' Find returns Nothing when no category has this Id, and then no extension filter is
             ' built.
-            Dim fileCategory As FileCategory = AppState.FileCategories.Items.Find(Function(category As FileCategory) category.Id = selectedCategoryIndex)
+            Dim fileCategory As FileCategory = AppState.FileCategories.Items.Find(Function(category As FileCategory) category.Id = selectedCategoryId)
             If fileCategory IsNot Nothing Then
                 Dim extensions As New System.Text.StringBuilder("")
                 Dim foundExtension As Boolean = EmbeddedData.ReadInt32(5632) <> 0
@@ -140,13 +140,12 @@ Partial Friend NotInheritable Class MainForm
         If AppState.FoundFiles.Items.Count = EmbeddedData.ReadInt32(5696) Then
             StatusLabel.Text = StringResources.NoFilesLoadedPressScanFilesToScanYourDrive
         Else
-            Dim label As LabelControl = StatusLabel
             Dim countFormat As String = StringResources.FilteredX0FileSOfX1Files
             ' This counts the rows left after filtering, while the total counts every found file.
             Dim rowCount As Integer = FileGridView.RowCount
             Dim rowCountText As String = rowCount.ToString(StringTable.ReadString(19505))
             Dim totalCount As Integer = AppState.FoundFiles.Items.Count
-            label.Text = String.Format(countFormat, rowCountText, totalCount.ToString(StringTable.ReadString(19505)))
+            StatusLabel.Text = String.Format(countFormat, rowCountText, totalCount.ToString(StringTable.ReadString(19505)))
         End If
     End Sub
 End Class

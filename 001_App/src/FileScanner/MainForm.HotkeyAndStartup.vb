@@ -4,7 +4,7 @@ Namespace FileScanner
 Partial Friend NotInheritable Class MainForm
     Inherits BaseForm
 
-    Private Sub OptionCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LaunchOnWindowsStartupCheckEdit_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The setting is saved before it is applied, so the stored choice and the startup
         ' registration both follow the check box.
         My.Settings.LaunchOnWindowsStartup = LaunchOnWindowsStartupCheckEdit.Checked
@@ -27,12 +27,11 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Friend Sub RestoreWindowState(ByVal nType As Integer)
-        Dim frm As Object
         ' With only this form open, no scan is needed; when the hotkey settings dialog is open,
         ' the window is left as it is.
         If My.Application.OpenForms.Count > 1 Then
-            For Each frm In My.Application.OpenForms
-                If CType(frm, Form).Name = My.Forms.GlobalHotkeySettingsForm.Name Then
+            For Each frm As Form In My.Application.OpenForms
+                If frm.Name = My.Forms.GlobalHotkeySettingsForm.Name Then
                     Return
                 End If
             Next
@@ -50,7 +49,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub OpenHotKeySettings(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frm As New GlobalHotkeySettingsForm
         frm.MainForm = Me
-        Dim result As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
         frm.Dispose()
         ' Refreshes the hotkey text once the dialog closes, whatever its result.
         GlobalHotKeyTextEdit.EditValue = AppState.HotKey.DisplayText

@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class MainForm
     Inherits BaseForm
 
 #Region " FILE CATEGORY EXTENSIONS "
-    Private Sub RefreshResults2()
+    Private Sub RefreshCategoryExtensionsGrid()
         ' With no row focused, the cell value is Nothing and CInt gives 0. Only positive IDs count
         ' as a category.
         Dim CategoryValue As Integer = CInt(FileCategoriesGridView.GetRowCellValue(FileCategoriesGridView.FocusedRowHandle, IdColumn))
@@ -34,13 +34,13 @@ Partial Friend NotInheritable Class MainForm
         Dim focusedRowHandle As Integer = FileCategoriesGridView.FocusedRowHandle
 
         If focusedRowHandle >= 0 Then
-            Dim CategoryLimit As Integer = CInt(FileCategoriesGridView.GetRowCellValue(focusedRowHandle, IdColumn))
+            Dim categoryId As Integer = CInt(FileCategoriesGridView.GetRowCellValue(focusedRowHandle, IdColumn))
 
             For Each rowHandle As Integer In AvailableExtensionsGridView.GetSelectedRows()
                 Dim Extension As String = CStr(AvailableExtensionsGridView.GetRowCellValue(rowHandle, App.StringTable.ReadString(4190)))
                 Dim description As String = CStr(AvailableExtensionsGridView.GetRowCellValue(rowHandle, App.StringTable.ReadString(4209)))
 
-                Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = CategoryLimit)
+                Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = categoryId)
                 Dim existing As FileExtension = category.FileExtensions.Find(Function(item As FileExtension) item.Extension = Extension)
 
                 ' Each extension text appears at most once per category. Adding one that already
@@ -53,18 +53,18 @@ Partial Friend NotInheritable Class MainForm
             Next
 
             ' Save before rebinding, so the grid shows the list exactly as it was persisted.
-            Dim saveOK As Boolean = App.AppState.FileCategories.Save()
-            RefreshResults2()
+            App.AppState.FileCategories.Save()
+            RefreshCategoryExtensionsGrid()
         End If
     End Sub
 
-    Private Sub ApplySearch()
+    Private Sub AddCustomExtension()
         If Len(CustomExtensionTextEdit.Text) > 0 Then
             Dim focusedRowHandle As Integer = FileCategoriesGridView.FocusedRowHandle
 
             If focusedRowHandle >= 0 Then
-                Dim Threshold As Integer = CInt(FileCategoriesGridView.GetRowCellValue(focusedRowHandle, IdColumn))
-                Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = Threshold)
+                Dim categoryId As Integer = CInt(FileCategoriesGridView.GetRowCellValue(focusedRowHandle, IdColumn))
+                Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = categoryId)
 
                 If category IsNot Nothing Then
                     Dim ExtensionText As String = Trim(CustomExtensionTextEdit.Text)
@@ -72,24 +72,24 @@ Partial Friend NotInheritable Class MainForm
 
                     If existing Is Nothing Then
                         category.FileExtensions.Add(New FileExtension With {.Extension = ExtensionText, .Description = String.Empty})
-                        Dim saveOK As Boolean = App.AppState.FileCategories.Save()
+                        App.AppState.FileCategories.Save()
                     End If
 
                     ' Rebind even when nothing was added. The box is then cleared and refocused so
                     ' the next extension can be typed right away.
-                    RefreshResults2()
+                    RefreshCategoryExtensionsGrid()
                     CustomExtensionTextEdit.Text = String.Empty
-                    Dim focused As Boolean = CustomExtensionTextEdit.Focus()
+                    CustomExtensionTextEdit.Focus()
                 End If
             End If
         End If
     End Sub
 
-    Private Sub AddCheckedCategories()
+    Private Sub RemoveSelectedExtensions()
         Dim focusedRowHandle As Integer = FileCategoriesGridView.FocusedRowHandle
 
         If focusedRowHandle >= 0 Then
-            Dim Limit As Integer = CInt(FileCategoriesGridView.GetRowCellValue(focusedRowHandle, IdColumn))
+            Dim categoryId As Integer = CInt(FileCategoriesGridView.GetRowCellValue(focusedRowHandle, IdColumn))
             Dim selectedExtensions As New List(Of String)
 
             ' Read all selected extension texts before removing any. Removing items from the bound
@@ -98,15 +98,15 @@ Partial Friend NotInheritable Class MainForm
                 selectedExtensions.Add(CStr(FileCategoryExtensionsGridView.GetRowCellValue(rowHandle, App.StringTable.ReadString(4190))))
             Next
 
-            For Each Pattern As String In selectedExtensions
-                Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = Limit)
-                Dim extension As FileExtension = category.FileExtensions.Find(Function(item As FileExtension) item.Extension = Pattern)
+            For Each extensionText As String In selectedExtensions
+                Dim category As FileCategory = App.AppState.FileCategories.Items.Find(Function(item As FileCategory) item.ID = categoryId)
+                Dim extension As FileExtension = category.FileExtensions.Find(Function(item As FileExtension) item.Extension = extensionText)
                 ' If no match is found, Remove gets Nothing, returns False and changes nothing.
-                Dim removed As Boolean = category.FileExtensions.Remove(extension)
+                category.FileExtensions.Remove(extension)
             Next
 
-            Dim saveOK As Boolean = App.AppState.FileCategories.Save()
-            RefreshResults2()
+            App.AppState.FileCategories.Save()
+            RefreshCategoryExtensionsGrid()
         End If
     End Sub
 #End Region
@@ -114,12 +114,12 @@ Partial Friend NotInheritable Class MainForm
 #Region " TOOLBAR "
     Private Sub AboutButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frm As New frmAbout
-        Dim result As DialogResult = frm.ShowDialog()
+        frm.ShowDialog()
         frm.Dispose()
         frm = Nothing
     End Sub
 
-    Private Sub UpdateStatusButton(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BrowseButton_LocationChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Keeps AboutButton a fixed distance to the left of BrowseButton.
         AboutButton.Left = BrowseButton.Left - App.EmbeddedData.ReadInt32(6044)
     End Sub
@@ -182,7 +182,7 @@ Partial Friend NotInheritable Class MainForm
         ' and Count are used without a null check.
         If CType(LanguageLookUp.Properties.DataSource, IList).Count = 0 Then
             Dim languageList As New Languages
-            Dim loadOK As Boolean = languageList.Load(App.EmbeddedData.ReadInt32(6068) <> 0)
+            languageList.Load(App.EmbeddedData.ReadInt32(6068) <> 0)
             LanguageLookUp.Properties.DataSource = languageList.Items
 
             ' A saved language wins. Otherwise the default one is shown, which sets EditValue

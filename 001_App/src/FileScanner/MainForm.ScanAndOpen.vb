@@ -53,19 +53,19 @@ Partial Friend NotInheritable Class MainForm
     ''' Handles the Click event of the open file button.
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub OnFilterTextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenFileButton_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenSelectedFiles()
         ' Keyboard focus goes back to the filter box, and the result of Focus is ignored.
-        Dim isFocused As Boolean = FilterTextEdit.Focus()
+        FilterTextEdit.Focus()
     End Sub
 
     ''' <summary>
-    ''' Handles the Click event of the scan folder control.
+    ''' Handles the Click event of the open folder button.
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub OnScanFolderClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenFolderButton_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenFirstFile()
-        Dim isFocused As Boolean = FilterTextEdit.Focus()
+        FilterTextEdit.Focus()
     End Sub
 
 #End Region
@@ -81,19 +81,16 @@ Partial Friend NotInheritable Class MainForm
         CategoryGroup.Properties.Items.Clear()
         CategoryGroup.Properties.Columns = 1
 
-        Dim firstItem As RadioGroupItem
         Dim index As Integer
         Dim displayText As String
         Dim category As FileCategory
-        Dim categoryItem As RadioGroupItem
 
         ' Value 0 marks the all-categories entry, and the other entries use category IDs as
         ' values, so no category should have ID 0.
         Dim newItem As RadioGroupItem = New RadioGroupItem()
         newItem.Value = 0
         newItem.Description = My.Resources.AllCategoriesText
-        firstItem = newItem
-        CategoryGroup.Properties.Items.Add(firstItem)
+        CategoryGroup.Properties.Items.Add(newItem)
 
         index = 0
         For Each category In AppState.FileCategories.Items
@@ -111,8 +108,7 @@ Partial Friend NotInheritable Class MainForm
             newItem = New RadioGroupItem()
             newItem.Value = category.ID
             newItem.Description = displayText
-            categoryItem = newItem
-            CategoryGroup.Properties.Items.Add(categoryItem)
+            CategoryGroup.Properties.Items.Add(newItem)
         Next
     End Sub
 
@@ -182,7 +178,7 @@ Partial Friend NotInheritable Class MainForm
     ''' <remarks></remarks>
     Public Sub OpenFileInExplorer(ByVal filePath As String)
         If File.Exists(filePath) Then
-            Dim explorerProcess As Process = Process.Start("", String.Concat("", filePath))
+            Process.Start("", String.Concat("", filePath))
             If My.Settings.MinimizeOnOpen Then
                 Me.WindowState = FormWindowState.Minimized
             End If
@@ -197,7 +193,7 @@ Partial Friend NotInheritable Class MainForm
 
         ' While a scan runs, this call acts as stop. It returns False so the caller can tell a
         ' stop from a start.
-        If HasScanned Then
+        If IsScanRunning Then
             If Scanner IsNot Nothing Then
                 Scanner.Stop()
             End If
@@ -247,7 +243,7 @@ Partial Friend NotInheritable Class MainForm
         StatusLabel.Text = My.Resources.StatusSearchingText
         ' The running state is set before Start, so a second click during the scan reaches the
         ' stop branch above instead of starting another scan.
-        HasScanned = True
+        IsScanRunning = True
         ScanButton.Text = My.Resources.StopScanText
         ScanButton.Image = My.Resources.StopImage
         Scanner.Start()

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class MainForm
 
 #Region " Event Handlers "
 
-    Private Sub RunScan(ByVal Cancelled As Boolean) Handles Scanner.ScanCompleted
+    Private Sub Scanner_ScanCompleted(ByVal Cancelled As Boolean) Handles Scanner.ScanCompleted
         ' The shared list is cleared and refilled under AppState.SyncRoot, so code locking the
         ' same object never sees it half replaced.
         SyncLock AppState.SyncRoot
@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class MainForm
 
         ScanButton.Text = My.Resources.StartScan
         ScanButton.Image = My.Resources.ScanImage
-        HasScanned = False
+        IsScanRunning = False
     End Sub
 
     Private Sub ReportProgress(ByVal FoundFiles As Integer, ByVal Folders As Integer, ByVal Milliseconds As Long) Handles Scanner.ScanProgress
@@ -66,12 +66,12 @@ Partial Friend NotInheritable Class MainForm
 
 #End Region
 
-    Private Sub LoadPreview()
+    Private Sub LoadInfoPage()
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim SponsorFolder As String = SponsorInfo.FindSponsorFolder()
             If Directory.Exists(SponsorFolder) Then
-                Dim Loaded As Boolean = HelpHelper.LoadHelpDocReader(InfoTabPage, SponsorFolder)
+                HelpHelper.LoadHelpDocReader(InfoTabPage, SponsorFolder)
             End If
         Catch ex As Exception
             ErrorReporter.ReportException(ex)

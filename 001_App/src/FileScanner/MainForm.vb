@@ -156,9 +156,9 @@ Partial Friend NotInheritable Class MainForm
     ''' nonzero, False when it is zero. In Visual Basic, field initializers run after MyBase.New and
     ''' before InitializeComponent, so this value is already set when the controls are created.
     ''' </summary>
-    Private Property HasScanned As Boolean = Global.App.EmbeddedData.ReadInt32(6104) <> 0
+    Private Property IsScanRunning As Boolean = Global.App.EmbeddedData.ReadInt32(6104) <> 0
     ''' <summary>
-    ''' Same rule as HasScanned, but using the embedded Int32 at 6108. Nonzero gives True.
+    ''' Same rule as IsScanRunning, but using the embedded Int32 at 6108. Nonzero gives True.
     ''' </summary>
     Private Property IsBannerLoaded As Boolean = Global.App.EmbeddedData.ReadInt32(6108) <> 0
     Private IconImageList As New ImageList
