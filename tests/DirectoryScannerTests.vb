@@ -65,7 +65,7 @@ Public Class DirectoryScannerTests
         Assert.Equal(Sorted({Root, Root & "\sub"}), Sorted(scanner.FoldersFound))
         Dim a As FileScanner.FoundFile = scanner.FilesFound.Single(Function(f) f.FileName = "a.txt")
         Assert.Equal(Root, a.PathName)
-        Assert.Equal(5UI, a.FileSizeInBytes)
+        Assert.Equal(5UL, a.FileSizeInBytes)
         Assert.Equal(New Date(2024, 3, 5, 10, 20, 30), a.LastWriteTime)
         Assert.False(a.ReadOnly OrElse a.Hidden)
         Assert.True(scanner.FilesFound.Single(Function(f) f.FileName = "b.JPG").ReadOnly)
